@@ -59,8 +59,8 @@ Public Class DatabaseOPS
             ' error message. If no text matches, strDatabaseVersion keeps its previous value and
             ' LoadData adds no row limit on ODBC.
             strSQLQueryTestQuery = "SELECT"
-            Dim myOdbcConnection As New Microsoft.Data.Odbc.OdbcConnection([Global].strDSNString)
-            Dim myOdbcDataAdapter As New Microsoft.Data.Odbc.OdbcDataAdapter(strSQLQueryTestQuery, myOdbcConnection)
+            Dim myOdbcConnection As New System.Data.Odbc.OdbcConnection([Global].strDSNString)
+            Dim myOdbcDataAdapter As New System.Data.Odbc.OdbcDataAdapter(strSQLQueryTestQuery, myOdbcConnection)
             Dim myDataTable As New DataTable
             Try
                 myOdbcConnection.Open()
@@ -127,8 +127,8 @@ Public Class DatabaseOPS
                     End If
                 End If
 
-                Dim myOdbcConnection As New Microsoft.Data.Odbc.OdbcConnection(dSNString)
-                Dim myOdbcDataAdapter As New Microsoft.Data.Odbc.OdbcDataAdapter(sQLQuery, myOdbcConnection)
+                Dim myOdbcConnection As New System.Data.Odbc.OdbcConnection(dSNString)
+                Dim myOdbcDataAdapter As New System.Data.Odbc.OdbcDataAdapter(sQLQuery, myOdbcConnection)
 
                 myOdbcConnection.Open()
 
@@ -525,13 +525,13 @@ Public Class DatabaseOPS
 
                 Main_Program.WriteToLog(sQLQuery)
 
-                Dim myOdbcConnection As New Microsoft.Data.Odbc.OdbcConnection(dSNString)
-                Dim myOdbcCommand As New Microsoft.Data.Odbc.OdbcCommand(sQLQuery)
+                Dim myOdbcConnection As New System.Data.Odbc.OdbcConnection(dSNString)
+                Dim myOdbcCommand As New System.Data.Odbc.OdbcCommand(sQLQuery)
                 ' A timeout of 0 makes the command wait without limit.
                 myOdbcCommand.CommandTimeout = 0
                 myOdbcCommand.Connection = myOdbcConnection
 
-                Dim myOdbcDataAdapter As New Microsoft.Data.Odbc.OdbcDataAdapter(myOdbcCommand)
+                Dim myOdbcDataAdapter As New System.Data.Odbc.OdbcDataAdapter(myOdbcCommand)
 
                 myOdbcConnection.Open()
                 Dim datStartTime As DateTime = Now

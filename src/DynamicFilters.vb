@@ -1,5 +1,3 @@
-Imports SyslogView.Main_Program.[Global]
-
 ''' <summary>
 ''' Keeps named filters as sorted "name&lt;Tab&gt;code&lt;Tab&gt;True/False" strings, capped at
 ''' intMaxEntries. They are persisted to filters.dat in the working directory.
@@ -10,7 +8,7 @@ Public Class DynamicFilters
     ''' <summary>
     ''' The cap is read once, when the instance is created.
     ''' </summary>
-    Private intMaxEntries As Short = intLicensedMaxFilters
+    Private intMaxEntries As Short = [Global].intLicensedMaxFilters
     Private strFilters() As String
 
     Public Sub New()

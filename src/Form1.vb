@@ -1,6 +1,6 @@
 Imports System.Windows
 Imports System.Math
-Imports Microsoft.Data.Odbc
+Imports System.Data.Odbc
 
 Partial Public Class Form1
 
@@ -329,7 +329,7 @@ Quit_Sub:
     ''' Rebuilds the Filter menu from scratch: the fixed Create and Edit items, a separator, then
     ''' one item per dynamic filter. GetMenu may leave the array Nothing when there are none.
     ''' </summary>
-    Private Sub FormSafeDynamicFilterMenuChanged()
+    Public Sub DynamicFilterMenuChanged()
         MenuItemFilter.MenuItems.Clear()
         MenuItemFilter.MenuItems.Add(MenuItemCreateFilters)
         MenuItemFilter.MenuItems.Add(MenuItemEditFilters)

@@ -1,5 +1,5 @@
 Option Explicit On
-Imports Microsoft.Data.Odbc
+Imports System.Data.Odbc
 Imports Microsoft.Win32
 Imports System.IO
 Imports SyslogView.Main_Program

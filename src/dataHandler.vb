@@ -1,8 +1,6 @@
 Option Strict On
 Option Explicit On 
 
-Imports SyslogView.Main_Program.[Global]
-
 ''' <summary>
 ''' Routes the results of the background DatabaseOPS loads back to the UI. Each result carries the
 ''' identifier string it was started with, and the handlers branch on that string.
@@ -26,7 +24,7 @@ Module DataHandler
             ' before it starts the LoadTotalPosts query.
             dbOPS.booCancelFlagThreadLoadValue = True
             ' Passing -1, -1 as the from/to posts leaves the range open.
-            dbOPS.ThreadLoadBatchData("LoadData", SQLCommand(True), SQLCommand(False), strDSNString, intMaxDataLoad, -1, -1)
+            dbOPS.ThreadLoadBatchData("LoadData", SQLCommand(True), SQLCommand(False), [Global].strDSNString, [Global].intMaxDataLoad, -1, -1)
         Catch exc As Exception
             Exception_Procedure(exc)
         End Try
@@ -42,7 +40,7 @@ Module DataHandler
             End If
             WriteToLog("UpdateData")
             f.TimerUpdate.Enabled = False
-            dbOPS.ThreadLoadBatchData("UpdateData", SQLCommand(True), SQLCommand(False), strDSNString, intMaxDataLoad, intLoadFromPost, intLoadToPost)
+            dbOPS.ThreadLoadBatchData("UpdateData", SQLCommand(True), SQLCommand(False), [Global].strDSNString, [Global].intMaxDataLoad, intLoadFromPost, intLoadToPost)
         Catch exc As Exception
             Exception_Procedure(exc)
         End Try
@@ -56,8 +54,8 @@ Module DataHandler
         Dim strSQL As String = "select triggered_alarms.id, triggered_alarms.definition_name, " & _
                     "triggered_alarms.Triggered_time, triggered_alarms.Log_entries_list from triggered_alarms, " & _
                     "alarmdefinitions where triggered_alarms.Alarm_definition_id=alarmdefinitions.id and " & _
-                    "alarmdefinitions.Popup_active=1 and triggered_alarms.id >" & intLatestPopup
-        dbOPS.ThreadLoadData("LoadAlarmData", strSQL, strDSNString)
+                    "alarmdefinitions.Popup_active=1 and triggered_alarms.id >" & [Global].intLatestPopup
+        dbOPS.ThreadLoadData("LoadAlarmData", strSQL, [Global].strDSNString)
     End Sub
 
     Public Sub RecordWaiting(ByVal identifier As String, ByVal ds As DataSet) Handles dbOPS.Record_Waiting
@@ -73,7 +71,7 @@ Module DataHandler
                             ' In real-time mode, a batch of at least intMaxDataLoad rows replaces
                             ' the list instead of extending it. With intMaxDataLoad 500, a 500-row
                             ' batch clears the list first.
-                            If ds.Tables(0).Rows.Count >= intMaxDataLoad And booRealTimeUpdate = True Then
+                            If ds.Tables(0).Rows.Count >= [Global].intMaxDataLoad And [Global].booRealTimeUpdate = True Then
                                 f.ListView1.Items.Clear()
                             End If
                             f.ListView1.AddData(ds)
@@ -89,7 +87,7 @@ Module DataHandler
                         If identifier = "LoadAlarmData" Then
                             ' Only the id in the last row is compared with intLatestShownPopup. If
                             ' it is not greater, no popup is shown or refreshed.
-                            If CType(ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1).Item(0), Int64) > intLatestShownPopup Then 'first check if there are any popups since last check
+                            If CType(ds.Tables(0).Rows(ds.Tables(0).Rows.Count - 1).Item(0), Int64) > [Global].intLatestShownPopup Then 'first check if there are any popups since last check
                                 If fPopup Is Nothing Then
                                     fPopup = New formPopup()
                                 End If
@@ -159,9 +157,9 @@ Module DataHandler
             If identifier = "LoadTotalPosts" Then
                 ' After a cancel, the stored total is kept and shown again rather than replaced.
                 If f.StatusBarPanelEntries.Text <> "cancelled!" Then
-                    intEntriesInDatabase = Int64.Parse(value.ToString)
+                    [Global].intEntriesInDatabase = Int64.Parse(value.ToString)
                 End If
-                f.UpdateStatusBarTotalEntries(intEntriesInDatabase.ToString)
+                f.UpdateStatusBarTotalEntries([Global].intEntriesInDatabase.ToString)
             End If
         Catch exc As Exception
             Exception_Procedure(exc)
@@ -180,15 +178,15 @@ Module DataHandler
     End Sub
 
     Private Sub LoaderThreadComplete(ByVal strIdentifier As String) Handles dbOPS.Thread_Complete
-        If booRealTimeUpdate Then
+        If [Global].booRealTimeUpdate Then
             f.TimerUpdate.Enabled = True
         End If
         If strIdentifier = "LoadData" Then
-            If booLoadTotalAmountofRecords = True Then
+            If [Global].booLoadTotalAmountofRecords = True Then
                 ' Cleared first so the count query is not flagged as cancelled. The count runs
                 ' only after a full LoadData.
                 dbOPS.booCancelFlagThreadLoadValue = False
-                dbOPS.ThreadLoadValue("LoadTotalPosts", SQLCommand(False), strDSNString)
+                dbOPS.ThreadLoadValue("LoadTotalPosts", SQLCommand(False), [Global].strDSNString)
             End If
         End If
     End Sub
