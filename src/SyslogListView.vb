@@ -266,6 +266,8 @@ Public Class SyslogListView
                 End If
 
             Loop Until 1 = 0
+        Catch ex As ThreadAbortException
+            ' Mono aborts this background thread when the program ends; that is no error.
         Catch ex As Exception
             ' Any exception shows the full text and ends the reader thread; after that no more
             ' queued rows are displayed.
