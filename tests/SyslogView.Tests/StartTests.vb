@@ -1,0 +1,133 @@
+Imports Microsoft.Win32
+
+''' <summary>
+''' Start, log-in, loading window, About and Help, and the error window.
+''' </summary>
+Public Class StartTests
+
+    <Fact> Public Sub DebugFlagMarksTheTitleAndWritesBothLogs()
+        Ui.Run(Sub()
+                   Dim title As String = f.Text
+                   IO.File.Delete("general.log") : IO.File.Delete("database.log")
+                   Try
+                       Ui.Invoke(GetType(Globals).Assembly.GetType("SyslogView.Main_Program"), "HandleCommandLineArguments", New Object() {New String() {"-d"}})
+                       Assert.EndsWith(" running in debug mode!", f.Text)
+                       Dim count As Object = Nothing
+                       dbOPS.LoadValue(count, "select count(*) from syslog", [Global].strDSNString)
+                   Finally
+                       DEBUGGING = False
+                       f.Text = title
+                   End Try
+                   Assert.Contains("select count(*) from syslog completed, 1 rows loaded", IO.File.ReadAllText("general.log"))
+                   Assert.Contains("SQLQuery: select count(*) from syslog", IO.File.ReadAllText("database.log"))
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub SettingsSaveToAndLoadFromTheRegistry()
+        Ui.Run(Sub()
+                   Dim maxQuery As Integer = [Global].intMaxSQLQuery
+                   Try
+                       [Global].intMaxSQLQuery = 12345
+                       [Global].colWarningBackColor = Color.Yellow
+                       [Global].colCustomColors = New Integer() {-1, 255}
+                       [Global].Dispose()
+                       Dim loaded As New Globals()
+                       Assert.Equal(12345, loaded.intMaxSQLQuery)
+                       Assert.Equal(Color.Yellow.ToArgb(), loaded.colWarningBackColor.ToArgb())
+                       Assert.Equal(New Integer() {-1, 255}, loaded.colCustomColors)
+                   Finally
+                       [Global].intMaxSQLQuery = maxQuery
+                       [Global].colWarningBackColor = Color.White
+                       [Global].Dispose()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub LogInListsDataSourcesWithoutTheStandardOnes()
+        Ui.Run(Sub()
+                   Const key As String = "Software\ODBC\ODBC.INI\ODBC Data Sources"
+                   Registry.CurrentUser.CreateSubKey(key).SetValue("MS Access Database", "Microsoft Access Driver")
+                   Dim sources() As String = Nothing
+                   Using login As New Log_In_Form()
+                       Dim args() As Object = {sources}
+                       Ui.Invoke(login, "GetODBCConnections", args)
+                       sources = CType(args(0), String())
+                   End Using
+                   Registry.CurrentUser.OpenSubKey(key, True).DeleteValue("MS Access Database")
+                   Assert.Contains("Syslog", sources)
+                   Assert.DoesNotContain("MS Access Database", sources)
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub CheckLoginNeedsTheThreeTablesOfTheDataSource()
+        Ui.Run(Sub()
+                   Using login As New Log_In_Form()
+                       Dim args() As Object = {""}
+                       Assert.True(CBool(Ui.Invoke(login, "CheckLogin", args)))
+                       Try
+                           [Global].strDSNString = "dsn=NoSuchSource"
+                           Assert.False(CBool(Ui.Invoke(login, "CheckLogin", args)))
+                           Assert.NotEqual("", CStr(args(0)))
+                       Finally
+                           [Global].strDSNString = Db.DSN
+                       End Try
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub RememberedPasswordIsStoredEncrypted()
+        Dim stored As String = DESEncrypt("s3cret pass", "0a01..x1")
+        Assert.NotEqual("s3cret pass", stored)
+        Assert.Equal("s3cret pass", DESDecrypt(stored, "0a01..x1"))
+    End Sub
+
+    <Fact> Public Sub LoadingWindowShowsWhileDataLoads()
+        Ui.Run(Sub()
+                   Using loading As New Loading_Data_Form()
+                       loading.Show()
+                       loading.Refresh()
+                       Assert.True(loading.Visible)
+                       Assert.Contains("Loading", loading.LabelLoading.Text)
+                       loading.Close()
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub AboutShowsVersionLicenseeAndLicenceType()
+        Ui.Run(Sub()
+                   Using about As New About_Form()
+                       about.Show()
+                       Assert.Equal("Licensed to Trial Version", about.LabelCustomer.Text)
+                       Assert.Equal("License type: Trial Version, 8 logging addresses", about.LabelLicense.Text)
+                       about.Close()
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub HelpContentsOpensTheManual()
+        Ui.Run(Sub()
+                   Dim viewer As String = IO.Path.GetFullPath("viewer.sh")
+                   Dim opened As String = IO.Path.GetFullPath("viewer.args")
+                   IO.File.Delete(opened)
+                   IO.File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > '" & opened & "'" & vbLf)
+                   Process.Start("chmod", "+x """ & viewer & """").WaitForExit()
+                   Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer)
+                   f.MenuItem14.PerformClick()
+                   WaitFor(Function() IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened) <> "", "the viewer")
+                   Assert.True(IO.File.Exists(IO.File.ReadAllText(opened)))
+                   Assert.EndsWith("manual.pdf", IO.File.ReadAllText(opened))
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub ErrorWindowShowsTheMessageAndWritesTheLog()
+        Ui.Run(Sub()
+                   Dim frm As New FormError()
+                   frm.excErrorCreatingException = New InvalidOperationException("test failure")
+                   frm.Show()
+                   Assert.Equal("test failure", frm.LabelErrorMessage.Text)
+                   Ui.Invoke(frm, "SaveErrorLog")
+                   Assert.StartsWith("test failure", IO.File.ReadAllText("error.log"))
+                   frm.Hide()
+               End Sub)
+    End Sub
+End Class
