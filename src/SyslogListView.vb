@@ -195,66 +195,10 @@ Public Class SyslogListView
 
     Private Sub AddDataThread()
         Try
-            Dim i As Integer = 0
             Do
-                ' The cancel flag is consumed once, so a single request clears the list on the
-                ' next pass only.
-                If Me.booCancel = True Then
-                    Me.booCancel = False
-                    Me.Items.Clear()
-                End If
-
-                If Me.queueData.Count <> 0 Then
-                    If Me.booCancel = True Then
-                        Me.booCancel = False
-                        Me.Items.Clear()
-                    End If
-                    Dim lstItem As ListViewItem
-                    Me.Busy = True
-                    Dim strRowData(8) As String
-
-                    For i = 0 To Me.queueData.Count - 1
-                        ' A row with fewer than nine fields makes a later index throw, which ends
-                        ' this thread through the outer Catch.
-                        strRowData = Me.queueData.Dequeue.split(Chr(5))
-                        lstItem = New ListViewItem(strRowData(0))
-                        ' Field order in the row differs from column order: column 2 shows field 5
-                        ' and column 5 shows field 4.
-                        lstItem.SubItems.Add(strRowData(3))
-                        lstItem.SubItems.Add(strRowData(5))
-                        lstItem.SubItems.Add(TranslateFacility(strRowData(1)))
-                        lstItem.SubItems.Add(TranslateSeverity(strRowData(2)))
-                        lstItem.SubItems.Add(strRowData(4))
-                        lstItem.SubItems.Add(strRowData(6))
-                        lstItem.SubItems.Add(strRowData(7))
-                        lstItem.SubItems.Add(ManipulateMessage(strRowData(8)))
-                        ColorRow(strRowData(2), lstItem)
-                        ' The Stack gathers the batch, and CopyTo writes it in reverse order; Sort
-                        ' sets the final order afterwards.
-                        lstItems.Push(lstItem)
-                        lstItem = Nothing
-                    Next i
-
-                    Dim lvItems(lstItems.Count - 1) As ListViewItem
-                    lstItems.CopyTo(lvItems, 0)
-                    Me.Items.AddRange(lvItems)
-                    lvItems = Nothing
-                    lstItems.Clear()
-
-                    CheckForBuffer()
-                    ' Sort runs after AddRange so the new rows are placed by numeric ID.
-                    Me.Sort()
-                    UpdateColumnWidth()
-                    ' For a numeric value, Nothing compares as zero, so a focus ID of 0 selects no
-                    ' row.
-                    If Main_Program.[Global].intFocusID <> Nothing Then
-                        For i = 0 To Me.Items.Count - 1
-                            If Me.Items(i).Text = Main_Program.[Global].intFocusID.ToString Then
-                                Me.Items(i).Selected = True
-                                Me.Items(i).EnsureVisible()
-                            End If
-                        Next
-                    End If
+                ' The rows are added on the thread that owns the list, once it has a window.
+                If Me.IsHandleCreated And (Me.booCancel Or Me.queueData.Count <> 0) Then
+                    Me.Invoke(New MethodInvoker(AddressOf AddQueuedData))
                 End If
 
                 If Me.Busy = True Then
@@ -273,6 +217,69 @@ Public Class SyslogListView
             ' queued rows are displayed.
             MsgBox(ex.ToString)
         End Try
+    End Sub
+
+    Private Sub AddQueuedData()
+        Dim i As Integer = 0
+        ' The cancel flag is consumed once, so a single request clears the list on the
+        ' next pass only.
+        If Me.booCancel = True Then
+            Me.booCancel = False
+            Me.Items.Clear()
+        End If
+
+        If Me.queueData.Count <> 0 Then
+            If Me.booCancel = True Then
+                Me.booCancel = False
+                Me.Items.Clear()
+            End If
+            Dim lstItem As ListViewItem
+            Me.Busy = True
+            Dim strRowData(8) As String
+
+            For i = 0 To Me.queueData.Count - 1
+                ' A row with fewer than nine fields makes a later index throw, which ends
+                ' this thread through the outer Catch.
+                strRowData = Me.queueData.Dequeue.split(Chr(5))
+                lstItem = New ListViewItem(strRowData(0))
+                ' Field order in the row differs from column order: column 2 shows field 5
+                ' and column 5 shows field 4.
+                lstItem.SubItems.Add(strRowData(3))
+                lstItem.SubItems.Add(strRowData(5))
+                lstItem.SubItems.Add(TranslateFacility(strRowData(1)))
+                lstItem.SubItems.Add(TranslateSeverity(strRowData(2)))
+                lstItem.SubItems.Add(strRowData(4))
+                lstItem.SubItems.Add(strRowData(6))
+                lstItem.SubItems.Add(strRowData(7))
+                lstItem.SubItems.Add(ManipulateMessage(strRowData(8)))
+                ColorRow(strRowData(2), lstItem)
+                ' The Stack gathers the batch, and CopyTo writes it in reverse order; Sort
+                ' sets the final order afterwards.
+                lstItems.Push(lstItem)
+                lstItem = Nothing
+            Next i
+
+            Dim lvItems(lstItems.Count - 1) As ListViewItem
+            lstItems.CopyTo(lvItems, 0)
+            Me.Items.AddRange(lvItems)
+            lvItems = Nothing
+            lstItems.Clear()
+
+            CheckForBuffer()
+            ' Sort runs after AddRange so the new rows are placed by numeric ID.
+            Me.Sort()
+            UpdateColumnWidth()
+            ' For a numeric value, Nothing compares as zero, so a focus ID of 0 selects no
+            ' row.
+            If Main_Program.[Global].intFocusID <> Nothing Then
+                For i = 0 To Me.Items.Count - 1
+                    If Me.Items(i).Text = Main_Program.[Global].intFocusID.ToString Then
+                        Me.Items(i).Selected = True
+                        Me.Items(i).EnsureVisible()
+                    End If
+                Next
+            End If
+        End If
     End Sub
 
     Public Function GetLatestPost() As Long
