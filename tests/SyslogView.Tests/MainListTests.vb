@@ -207,7 +207,7 @@ Public Class MainListTests
                        WaitLoaded()
                    End Try
                    Assert.Equal("SYSLOG", [Global].TABLE_NAME)
-                   Assert.DoesNotContain(stored.ToString, ShownIds())
+                   Assert.DoesNotContain(f.ListView1.Items.Cast(Of ListViewItem), Function(item) item.SubItems(6).Text = "test-stored")
                End Sub)
     End Sub
 
