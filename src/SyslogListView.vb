@@ -390,15 +390,14 @@ Public Class SyslogListView
 
     Private Sub ColorRow(ByRef strSeverity As String, ByRef lstItem As ListViewItem)
         If Not strSeverity.GetType Is System.Type.GetType("System.DBNull") Then
-            ' Severities 1 to 3 use the error icon, 4 and 5 the warning icon, and 6 and 7 the
-            ' information icon; severity "0" and unknown codes keep the default colours and no
-            ' icon.
+            ' Severities 0 to 3 use the error icon, 4 and 5 the warning icon, and 6 and 7 the
+            ' information icon; unknown codes keep the default colours and no icon.
             Select Case strSeverity
-                Case "1"
+                Case "0", "1"
                     If Main_Program.[Global].booShowIcons = True Then
                         lstItem.ImageIndex = 2
                     End If
-                    ' Severity 1 takes the emergency colours.
+                    ' Severities 0 and 1 take the emergency colours.
                     lstItem.BackColor = Main_Program.[Global].colEmergencyBackColor
                     lstItem.ForeColor = Main_Program.[Global].colEmergencyForeColor
                 Case "2"

@@ -7,21 +7,26 @@ Public Class MainListTests
     <Fact> Public Sub ListShowsNewestEntriesTranslatedColouredAndCounted()
         Ui.Run(Sub()
                    [Global].colErrorBackColor = Color.Red
+                   [Global].colEmergencyForeColor = Color.Red
                    Try
+                       Dim emergencyId As Integer = AddEntry(0, "test-list", "power failed")
                        Dim errorId As Integer = AddEntry(3, "test-list", "disk failed")
                        Dim infoId As Integer = AddEntry(6, "test-list", "job ran")
                        Reload()
                        Dim info As ListViewItem = f.ListView1.Items(0), failure As ListViewItem = f.ListView1.Items(1)
-                       Assert.Equal({infoId.ToString, errorId.ToString}, {info.Text, failure.Text})
+                       Dim emergency As ListViewItem = f.ListView1.Items(2)
+                       Assert.Equal({infoId.ToString, errorId.ToString, emergencyId.ToString}, {info.Text, failure.Text, emergency.Text})
                        Assert.Equal({"User", "Information", "test-list", "test-app", "job ran"}, _
                                     {info.SubItems(3).Text, info.SubItems(4).Text, info.SubItems(6).Text, info.SubItems(7).Text, info.SubItems(8).Text})
-                       Assert.Equal({0, 2}, {info.ImageIndex, failure.ImageIndex})
+                       Assert.Equal({0, 2, 2}, {info.ImageIndex, failure.ImageIndex, emergency.ImageIndex})
                        Assert.Equal(Color.Red.ToArgb, failure.BackColor.ToArgb)
+                       Assert.Equal(Color.Red.ToArgb, emergency.ForeColor.ToArgb)
                        Assert.Equal("200 posts loaded", f.StatusBarPanelEntries.Text)
                        Dim total As String = "Total posts: " & CStr(Exec("SELECT count(*) FROM SYSLOG"))
                        WaitFor(Function() f.StatusPanelTotalEntries.Text = total, total)
                    Finally
                        [Global].colErrorBackColor = Color.White
+                       [Global].colEmergencyForeColor = Color.Black
                    End Try
                End Sub)
     End Sub
