@@ -749,7 +749,7 @@ Public Class DatabaseOPS
                 myWriter.WriteLine(intRows & " rows loaded in " & strTime & " ms")
                 myWriter.Close()
             Catch ex As Exception
-                If ex.Message.IndexOf("used by another process") <> -1 Then
+                If ex.Message.IndexOf("used by another process") <> -1 Or ex.Message.IndexOf("Sharing violation") <> -1 Then
                     WriteToDBPerfLog("Retry: " & strSQLQuery, intRows, strTime)
                 Else
                     Exception_Procedure(ex)

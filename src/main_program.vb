@@ -420,7 +420,7 @@ Module Main_Program
             Catch ex As Exception
                 ' If the log file is locked, another attempt is made with the entry marked
                 ' "Retry:". Any other failure goes to the error dialog.
-                If ex.Message.IndexOf("used by another process") <> -1 Then
+                If ex.Message.IndexOf("used by another process") <> -1 Or ex.Message.IndexOf("Sharing violation") <> -1 Then
                     WriteToLog(Date.Now & vbTab & "Retry: " & strLogEntry)
                 Else
                     Exception_Procedure(ex)

@@ -23,6 +23,44 @@ Public Class StartTests
                End Sub)
     End Sub
 
+    <Fact> Public Sub DebugLogsTakeEveryEntryWhenThreadsWriteAtOnce()
+        Ui.Run(Sub()
+                   Dim program As Type = GetType(Globals).Assembly.GetType("SyslogView.Main_Program")
+                   Dim errorField As Reflection.FieldInfo = program.GetField("frmError", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+                   ' A FormError already held keeps Exception_Procedure from opening a modal one;
+                   ' a write that is not retried is then simply missing from the log.
+                   Dim held As New FormError()
+                   errorField.SetValue(Nothing, held)
+                   IO.File.Delete("general.log") : IO.File.Delete("database.log")
+                   DEBUGGING = True
+                   Dim writers As New List(Of Threading.Thread)
+                   Try
+                       For Each name As String In {"a", "b"}
+                           Dim writer As String = name
+                           writers.Add(New Threading.Thread(Sub()
+                                                                For i As Integer = 1 To 300
+                                                                    WriteToLog("<" & writer & i & ">")
+                                                                    Ui.Invoke(dbOPS, "WriteToDBPerfLog", "<" & writer & i & ">", CShort(1), "0")
+                                                                Next
+                                                            End Sub))
+                       Next
+                       writers.ForEach(Sub(t) t.Start())
+                       Assert.True(writers.TrueForAll(Function(t) t.Join(TimeSpan.FromSeconds(60))), "the writers did not finish")
+                   Finally
+                       DEBUGGING = False
+                       errorField.SetValue(Nothing, Nothing)
+                       held.Dispose()
+                   End Try
+                   Dim general As String = IO.File.ReadAllText("general.log"), database As String = IO.File.ReadAllText("database.log")
+                   For Each name As String In {"a", "b"}
+                       For i As Integer = 1 To 300
+                           Assert.Contains("<" & name & i & ">", general)
+                           Assert.Contains("<" & name & i & ">", database)
+                       Next
+                   Next
+               End Sub)
+    End Sub
+
     <Fact> Public Sub SettingsSaveToAndLoadFromTheRegistry()
         Ui.Run(Sub()
                    Dim maxQuery As Integer = [Global].intMaxSQLQuery
