@@ -48,7 +48,7 @@ Public Class SyslogListView
         Me.AddImagesToList()
         Me.SmallImageList = Me.imageList
         Me.AddColumns()
-        ' The reader thread starts here and runs for the life of the control; as a background
+        ' The reader thread starts here and runs until the control is disposed; as a background
         ' thread it does not keep the process alive.
         threadUpdate = New System.Threading.Thread(AddressOf AddDataThread)
         threadUpdate.IsBackground = True
@@ -186,8 +186,9 @@ Public Class SyslogListView
             For iField = 0 To dataSet.Tables(0).Columns.Count - 1
                 strRow = strRow & dataSet.Tables(0).Rows(iRecord).Item(iField) & Chr(5)
             Next
-            ' Removes the separator left after the last field.
-            strRow = strRow.Trim(Chr(5))
+            ' Removes the separator left after the last field, and only that one, so empty
+            ' trailing fields such as an empty message keep their place.
+            strRow = strRow.Remove(strRow.Length - 1)
             Me.queueData.Enqueue(strRow)
             strRow = Nothing
         Next
@@ -209,7 +210,7 @@ Public Class SyslogListView
                     Threading.Thread.Sleep(200)
                 End If
 
-            Loop Until 1 = 0
+            Loop Until Me.IsDisposed
         Catch ex As ThreadAbortException
             ' Mono aborts this background thread when the program ends; that is no error.
         Catch ex As Exception
@@ -283,7 +284,7 @@ Public Class SyslogListView
     End Sub
 
     Public Function GetLatestPost() As Long
-        If Not Me.Items Is Nothing Then
+        If Me.Items.Count <> 0 Then
             ' Relies on the descending sort putting the highest ID at index 0.
             Return Long.Parse(Me.Items(0).Text)
         End If
@@ -441,14 +442,13 @@ Public Class SyslogListView
     End Sub
 
     Private Sub CheckForBuffer()
-        ' Rows are removed only while real-time update is on, one level of recursion per surplus
-        ' row; 2,500 rows with a buffer of 2,000 means 500 nested calls.
+        ' Rows are removed only while real-time update is on, one surplus row per pass; 2,500 rows
+        ' with a buffer of 2,000 means 500 passes.
         If Me.Items.Count <> Nothing Then
-            If Me.Items.Count > Me.RowBuffer And Main_Program.[Global].booRealTimeUpdate = True Then
+            While Me.Items.Count > Me.RowBuffer And Main_Program.[Global].booRealTimeUpdate = True
                 ' Removes the row currently at the end of the list.
                 Me.Items(Me.Items.Count - 1).Remove()
-                CheckForBuffer()
-            End If
+            End While
         End If
     End Sub
 
