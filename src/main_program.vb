@@ -79,9 +79,9 @@ Module Main_Program
                     End If
                 End If
 
-                ' "Any" and the loading placeholder both mean no host filter.
+                ' "Any" and the placeholders both mean no host filter.
                 If f.ComboBoxHost.SelectedItem <> "Any" And f.ComboBoxHost.SelectedItem <> _
-                    "Loading, please wait" Then
+                    "Loading, please wait" And f.ComboBoxHost.SelectedItem <> "Not Loaded" Then
                     ' Single quotes are doubled so the host name stays a single SQL string
                     ' literal.
                     strSQLCommand = strSQLCommand & " HEADER_HOST = '" & f.ComboBoxHost.SelectedItem.Replace( _
@@ -89,7 +89,7 @@ Module Main_Program
                 End If
 
                 If f.ComboBoxProcess.SelectedItem <> "Any" And f.ComboBoxProcess.SelectedItem <> _
-                    "Loading, please wait" Then
+                    "Loading, please wait" And f.ComboBoxProcess.SelectedItem <> "Not Loaded" Then
                     strSQLCommand = strSQLCommand & " MSG_TAG = '" & f.ComboBoxProcess.SelectedItem.Replace( _
                                     "'", "''") & "'" & " and"
                 End If
@@ -410,7 +410,7 @@ Module Main_Program
     ''' <summary>
     ''' Appends to general.log in the working directory, and only when debug mode is on.
     ''' </summary>
-    Public Sub WriteToLog(ByVal strLogEntry As String)
+    Public Sub WriteToLog(ByVal strLogEntry As String, Optional ByVal intRetries As Integer = 0)
         If DEBUGGING = True Then
             Try
                 Dim strLogFile As String : strLogFile = "general.log"
@@ -418,10 +418,12 @@ Module Main_Program
                 strLogWriter.WriteLine(Date.Now & vbTab & strLogEntry)
                 strLogWriter.Close()
             Catch ex As Exception
-                ' If the log file is locked, another attempt is made with the entry marked
-                ' "Retry:". Any other failure goes to the error dialog.
-                If ex.Message.IndexOf("used by another process") <> -1 Or ex.Message.IndexOf("Sharing violation") <> -1 Then
-                    WriteToLog(Date.Now & vbTab & "Retry: " & strLogEntry)
+                ' If the log file is locked, up to 100 more attempts are made 10 ms apart, with the
+                ' entry marked "Retry:". A file locked for longer, and any other failure, goes to
+                ' the error dialog.
+                If (ex.Message.IndexOf("used by another process") <> -1 Or ex.Message.IndexOf("Sharing violation") <> -1) And intRetries < 100 Then
+                    Threading.Thread.Sleep(10)
+                    WriteToLog(Date.Now & vbTab & "Retry: " & strLogEntry, intRetries + 1)
                 Else
                     Exception_Procedure(ex)
                 End If
