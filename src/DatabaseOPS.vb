@@ -18,7 +18,7 @@ Public Class DatabaseOPS
     Public Delegate Sub MethodInvokerArgs(ByRef data As Object)
 
     Private Latest_thread_data As System.Threading.Thread
-    Private intAmountofThreads As Int16
+    Private intAmountofThreads As Integer
     Private intMinIDInDatabase As Int64
 
     Private intMaxIDOld As Int64
@@ -96,6 +96,10 @@ Public Class DatabaseOPS
                 myOleDbConnection.Open()
                 myOleDbDataAdapter.Fill(myDataset)
             Catch
+            Finally
+                myOleDbConnection.Close()
+                myOleDbConnection.Dispose()
+                myOleDbDataAdapter.Dispose()
             End Try
         End If
 
@@ -118,43 +122,45 @@ Public Class DatabaseOPS
                 ElseIf strDatabaseVersion = "MSSQL" Then
                     ' The rewrite assumes the query starts with "SELECT DISTINCT" (15 characters)
                     ' or "SELECT " (7 characters). For example, "SELECT host FROM syslog" becomes
-                    ' "SELECT TOP 0 host FROM syslog". A DISTINCT anywhere in the query selects
-                    ' the 15-character cut.
-                    If sQLQuery.ToUpper.IndexOf("DISTINCT") <> -1 Then
+                    ' "SELECT TOP 0 host FROM syslog".
+                    If sQLQuery.ToUpper.StartsWith("SELECT DISTINCT") Then
                         sQLQuery = "SELECT DISTINCT TOP 0 " & sQLQuery.Substring(15)
                     Else
                         sQLQuery = "SELECT TOP 0 " & sQLQuery.Substring(7)
                     End If
                 End If
 
-                Dim myOdbcConnection As New System.Data.Odbc.OdbcConnection(dSNString)
-                Dim myOdbcDataAdapter As New System.Data.Odbc.OdbcDataAdapter(sQLQuery, myOdbcConnection)
+                ' Using releases the connection also when the query fails.
+                Using myOdbcConnection As New System.Data.Odbc.OdbcConnection(dSNString)
+                    Dim myOdbcDataAdapter As New System.Data.Odbc.OdbcDataAdapter(sQLQuery, myOdbcConnection)
 
-                myOdbcConnection.Open()
+                    myOdbcConnection.Open()
 
-                Dim datStartTime As DateTime = Now
-                myOdbcDataAdapter.Fill(myDataSet, "Syslog")
-                myOdbcConnection.Close()
-                myOdbcConnection.Dispose()
-                myDataSet.Dispose()
-                myOdbcDataAdapter.Dispose()
+                    Dim datStartTime As DateTime = Now
+                    myOdbcDataAdapter.Fill(myDataSet, "Syslog")
+                    myOdbcConnection.Close()
+                    myOdbcConnection.Dispose()
+                    myDataSet.Dispose()
+                    myOdbcDataAdapter.Dispose()
+                End Using
 
             ElseIf [Global].strDatabaseEngine = "Access" Then
 
-                If sQLQuery.ToUpper.IndexOf("DISTINCT") <> -1 Then
+                If sQLQuery.ToUpper.StartsWith("SELECT DISTINCT") Then
                     sQLQuery = "SELECT DISTINCT TOP 1 " & sQLQuery.Substring(15)
                 Else
                     sQLQuery = "SELECT TOP 1 " & sQLQuery.Substring(7)
                 End If
 
-                Dim myOleDbConnection As New Data.OleDb.OleDbConnection(dSNString)
-                Dim myOleDbDataAdapter As New Data.OleDb.OleDbDataAdapter(sQLQuery, myOleDbConnection)
+                Using myOleDbConnection As New Data.OleDb.OleDbConnection(dSNString)
+                    Dim myOleDbDataAdapter As New Data.OleDb.OleDbDataAdapter(sQLQuery, myOleDbConnection)
 
-                myOleDbConnection.Open()
-                myOleDbDataAdapter.Fill(myDataSet, "Syslog")
-                myOleDbConnection.Close()
-                myOleDbConnection.Dispose()
-                myOleDbDataAdapter.Dispose()
+                    myOleDbConnection.Open()
+                    myOleDbDataAdapter.Fill(myDataSet, "Syslog")
+                    myOleDbConnection.Close()
+                    myOleDbConnection.Dispose()
+                    myOleDbDataAdapter.Dispose()
+                End Using
 
             End If
             ' True only when the query ran without error. For an engine other than ODBC or Access
@@ -219,7 +225,7 @@ Public Class DatabaseOPS
             Dim intRowsCount As Int64
 
             ' Only batch loads are counted, and Busy reports True while any of them is running.
-            intAmountofThreads = intAmountofThreads + 1
+            Threading.Interlocked.Increment(intAmountofThreads)
 
             strIdentifier = State(0)
             strSQLQuery = State(1)
@@ -308,8 +314,8 @@ Public Class DatabaseOPS
                         End If
 
                         ' Counts the rows actually loaded, which LoadData may cap at
-                        ' intMaxDataLoad.
-                        intRowsCountTotal = intRowsCountTotal + myDataSet.Tables(0).Rows.Count
+                        ' intMaxDataLoad; a failed load leaves no table and counts none.
+                        If myDataSet.Tables.Count <> 0 Then intRowsCountTotal = intRowsCountTotal + myDataSet.Tables(0).Rows.Count
                         intMaxID = intMaxID - intAmountHelp
 
                         intAmountHelp = intAmount
@@ -333,7 +339,7 @@ Public Class DatabaseOPS
                 ' The row at the next window's top id is sent as Interim_Data so the caller can
                 ' show progress. Nothing is sent when that id has no row.
                 LoadData(myDataSet, "select * from " & [Global].TABLE_NAME & " where id = " & CStr(intMaxID), strDSNString, [Global].intMaxDataLoad)
-                If (Latest_thread_data Is System.Threading.Thread.CurrentThread) And (myDataSet.Tables(0).Rows.Count > 0) Then
+                If (Latest_thread_data Is System.Threading.Thread.CurrentThread) AndAlso myDataSet.Tables.Count <> 0 AndAlso (myDataSet.Tables(0).Rows.Count > 0) Then
                     Me.Invoke(New MethodInvokerArgs(AddressOf RaiseInterimData), New Object() {New Object() {strIdentifier, myDataSet}})
                 End If
 
@@ -350,11 +356,13 @@ Public Class DatabaseOPS
                 Me.Invoke(New MethodInvokerArgs(AddressOf RaiseStopLoading), New Object() {New Object() {"Cancel"}})
             End If
 
-            intAmountofThreads = intAmountofThreads - 1
+            Threading.Interlocked.Decrement(intAmountofThreads)
 
         Catch ex As Exception
-            MsgBox(ex.ToString)
-            Throw ex
+            ' A failed worker still leaves the count, and the error goes to the error dialog
+            ' instead of ending the process from this pool thread.
+            Threading.Interlocked.Decrement(intAmountofThreads)
+            Exception_Procedure(ex)
         End Try
 
     End Sub
@@ -438,7 +446,7 @@ Public Class DatabaseOPS
 
         LoadData(myDataSet, strSQLQuery, strDSNString, 1)
 
-        If Not (myDataSet.Tables.Count = 0) Then
+        If Not (myDataSet.Tables.Count = 0) AndAlso myDataSet.Tables(0).Rows.Count <> 0 Then
             Dim myDataRow As DataRow = myDataSet.Tables(0).Rows(0)
             ' The flag only suppresses the event; the query still runs.
             If booCancelFlagThreadLoadValue = False Then
@@ -462,14 +470,14 @@ Public Class DatabaseOPS
 
     ''' <summary>
     ''' Returns the first column of the first row. DBNull becomes 0, and value stays unchanged when
-    ''' the query yields no table, such as after a failed LoadData.
+    ''' the query yields no table, such as after a failed LoadData, or no row.
     ''' </summary>
     Public Sub LoadValue(ByRef value As Object, ByVal in_SQLQuery As String, ByVal in_DSNString As String)
         Dim myDataSet As New DataSet
 
         LoadData(myDataSet, in_SQLQuery, in_DSNString, 1)
 
-        If Not (myDataSet.Tables.Count = 0) Then
+        If Not (myDataSet.Tables.Count = 0) AndAlso myDataSet.Tables(0).Rows.Count <> 0 Then
             Dim myDataRow As DataRow = myDataSet.Tables(0).Rows(0)
 
             If myDataRow.Item(0).GetType() Is Type.GetType("System.DBNull") Then
@@ -511,7 +519,7 @@ Public Class DatabaseOPS
 
                         If sQLQuery.ToUpper.IndexOf("UPDATE") = -1 Then
 
-                            If sQLQuery.ToUpper.IndexOf("DISTINCT") <> -1 Then
+                            If sQLQuery.ToUpper.StartsWith("SELECT DISTINCT") Then
                                 sQLQuery = "SELECT DISTINCT TOP " & intAmount & " " & sQLQuery.Substring(15)
                             Else
                                 sQLQuery = "SELECT TOP " & intAmount & " " & sQLQuery.Substring(7)
@@ -525,38 +533,40 @@ Public Class DatabaseOPS
 
                 Main_Program.WriteToLog(sQLQuery)
 
-                Dim myOdbcConnection As New System.Data.Odbc.OdbcConnection(dSNString)
-                Dim myOdbcCommand As New System.Data.Odbc.OdbcCommand(sQLQuery)
-                ' A timeout of 0 makes the command wait without limit.
-                myOdbcCommand.CommandTimeout = 0
-                myOdbcCommand.Connection = myOdbcConnection
+                ' Using releases the connection also when the query fails.
+                Using myOdbcConnection As New System.Data.Odbc.OdbcConnection(dSNString)
+                    Dim myOdbcCommand As New System.Data.Odbc.OdbcCommand(sQLQuery)
+                    ' A timeout of 0 makes the command wait without limit.
+                    myOdbcCommand.CommandTimeout = 0
+                    myOdbcCommand.Connection = myOdbcConnection
 
-                Dim myOdbcDataAdapter As New System.Data.Odbc.OdbcDataAdapter(myOdbcCommand)
+                    Dim myOdbcDataAdapter As New System.Data.Odbc.OdbcDataAdapter(myOdbcCommand)
 
-                myOdbcConnection.Open()
-                Dim datStartTime As DateTime = Now
-                myOdbcDataAdapter.Fill(dataset, "Syslog")
+                    myOdbcConnection.Open()
+                    Dim datStartTime As DateTime = Now
+                    myOdbcDataAdapter.Fill(dataset, "Syslog")
 
-                Dim intRows As Int16
-                If dataset.Tables.Count = 0 Then
-                    intRows = 0
-                Else
-                    intRows = dataset.Tables(0).Rows.Count
-                End If
+                    Dim intRows As Integer
+                    If dataset.Tables.Count = 0 Then
+                        intRows = 0
+                    Else
+                        intRows = dataset.Tables(0).Rows.Count
+                    End If
 
-                Main_Program.WriteToLog(sQLQuery & " completed, " & intRows & " rows loaded")
-                WriteToDBPerfLog(sQLQuery, intRows, (Now.Subtract(datStartTime).TotalMilliseconds))
+                    Main_Program.WriteToLog(sQLQuery & " completed, " & intRows & " rows loaded")
+                    WriteToDBPerfLog(sQLQuery, intRows, (Now.Subtract(datStartTime).TotalMilliseconds))
 
-                myOdbcConnection.Close()
-                myOdbcConnection.Dispose()
-                myOdbcDataAdapter.Dispose()
+                    myOdbcConnection.Close()
+                    myOdbcConnection.Dispose()
+                    myOdbcDataAdapter.Dispose()
+                End Using
 
             Else
                 If [Global].strDatabaseEngine = "Access" Then
 
                     If intAmount <> -1 And sQLQuery.ToUpper.IndexOf("UPDATE") = -1 Then
 
-                        If sQLQuery.ToUpper.IndexOf("DISTINCT") <> -1 Then
+                        If sQLQuery.ToUpper.StartsWith("SELECT DISTINCT") Then
                             sQLQuery = "SELECT DISTINCT TOP " & intAmount & " " & sQLQuery.Substring(15)
                         Else
                             sQLQuery = "SELECT TOP " & intAmount & " " & sQLQuery.Substring(7)
@@ -564,30 +574,31 @@ Public Class DatabaseOPS
 
                     End If
 
-                    Dim myOleDbConnection As New Data.OleDb.OleDbConnection(dSNString)
-                    Dim myOleDbCommand As New Data.OleDb.OleDbCommand(sQLQuery)
-                    myOleDbCommand.CommandTimeout = 0
-                    myOleDbCommand.Connection = myOleDbConnection
+                    Using myOleDbConnection As New Data.OleDb.OleDbConnection(dSNString)
+                        Dim myOleDbCommand As New Data.OleDb.OleDbCommand(sQLQuery)
+                        myOleDbCommand.CommandTimeout = 0
+                        myOleDbCommand.Connection = myOleDbConnection
 
-                    Dim myOleDbDataAdapter As New Data.OleDb.OleDbDataAdapter(myOleDbCommand)
+                        Dim myOleDbDataAdapter As New Data.OleDb.OleDbDataAdapter(myOleDbCommand)
 
-                    myOleDbConnection.Open()
-                    Dim datStartTime As DateTime = Now
-                    myOleDbDataAdapter.Fill(dataset, "Syslog")
+                        myOleDbConnection.Open()
+                        Dim datStartTime As DateTime = Now
+                        myOleDbDataAdapter.Fill(dataset, "Syslog")
 
 
-                    Dim intRows As Int16
-                    If dataset.Tables.Count = 0 Then
-                        intRows = 0
-                    Else
-                        intRows = dataset.Tables(0).Rows.Count
-                    End If
+                        Dim intRows As Integer
+                        If dataset.Tables.Count = 0 Then
+                            intRows = 0
+                        Else
+                            intRows = dataset.Tables(0).Rows.Count
+                        End If
 
-                    WriteToDBPerfLog(sQLQuery, intRows, (Now.Subtract(datStartTime).TotalMilliseconds))
+                        WriteToDBPerfLog(sQLQuery, intRows, (Now.Subtract(datStartTime).TotalMilliseconds))
 
-                    myOleDbConnection.Close()
-                    myOleDbConnection.Dispose()
-                    myOleDbDataAdapter.Dispose()
+                        myOleDbConnection.Close()
+                        myOleDbConnection.Dispose()
+                        myOleDbDataAdapter.Dispose()
+                    End Using
 
                 End If
             End If
@@ -620,7 +631,7 @@ Public Class DatabaseOPS
             ' engines request zero rows.
             Dim myDataSet As New DataSet
             LoadData(myDataSet, sQLQuery, dSNString, 1)
-            If myDataSet.Tables("Syslog").Rows.Count = 1 Then
+            If myDataSet.Tables.Contains("Syslog") AndAlso myDataSet.Tables("Syslog").Rows.Count = 1 Then
                 myDataSet.Tables("Syslog").Rows(0).Delete()
                 myDataSet.AcceptChanges()
             End If
@@ -736,9 +747,10 @@ Public Class DatabaseOPS
 
     ''' <summary>
     ''' Writes only when DEBUGGING is set, appending to database.log in the current directory. When
-    ''' the file is in use, the write is retried with a "Retry: " prefix.
+    ''' the file is in use, the write is retried up to 100 times, 10 ms apart, with a "Retry: "
+    ''' prefix.
     ''' </summary>
-    Private Sub WriteToDBPerfLog(ByVal strSQLQuery As String, ByVal intRows As Int16, ByVal strTime As String)
+    Private Sub WriteToDBPerfLog(ByVal strSQLQuery As String, ByVal intRows As Integer, ByVal strTime As String, Optional ByVal intRetries As Integer = 0)
 
         If DEBUGGING = True Then
             Try
@@ -749,8 +761,9 @@ Public Class DatabaseOPS
                 myWriter.WriteLine(intRows & " rows loaded in " & strTime & " ms")
                 myWriter.Close()
             Catch ex As Exception
-                If ex.Message.IndexOf("used by another process") <> -1 Or ex.Message.IndexOf("Sharing violation") <> -1 Then
-                    WriteToDBPerfLog("Retry: " & strSQLQuery, intRows, strTime)
+                If (ex.Message.IndexOf("used by another process") <> -1 Or ex.Message.IndexOf("Sharing violation") <> -1) And intRetries < 100 Then
+                    Threading.Thread.Sleep(10)
+                    WriteToDBPerfLog("Retry: " & strSQLQuery, intRows, strTime, intRetries + 1)
                 Else
                     Exception_Procedure(ex)
                 End If
