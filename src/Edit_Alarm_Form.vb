@@ -164,6 +164,7 @@ Partial Public Class Edit_Alarm_Form
         'code for when new button is pressed
         Dim CreateAlarmForm As New Create_Alarm_Form
         CreateAlarmForm.ShowDialog()
+        CreateAlarmForm.Dispose()
         ' The list is reloaded so a rule saved in the new editor appears.
         Update_CheckedListBox()
     End Sub

@@ -80,7 +80,9 @@ Public Class Edit_Filter_Form
     Private Sub ButtonNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonNew.Click
         Dim frmNewFilterForm As New Create_Filter_Form
         Call frmNewFilterForm.ResetFields()
-        Call frmNewFilterForm.Show()
+        ' Modal, so the list is reloaded once the new filter has been saved.
+        Call frmNewFilterForm.ShowDialog()
+        Call frmNewFilterForm.Dispose()
         Call LoadProcedure()
     End Sub
 
@@ -95,7 +97,8 @@ Public Class Edit_Filter_Form
             frmNewFilterForm.TextBoxSQLQuery.Text = dynDynamicFilters.GetCode(CType(CheckedListBoxFilters.CheckedItems.Item(0), String))
             frmNewFilterForm.TextBoxFiltername.Text = CType(CheckedListBoxFilters.CheckedItems.Item(0), String)
             frmNewFilterForm.ButtonEdit.Text = "Reset"
-            Call frmNewFilterForm.Show()
+            Call frmNewFilterForm.ShowDialog()
+            Call frmNewFilterForm.Dispose()
             Call LoadProcedure()
         End If
     End Sub
