@@ -32,6 +32,7 @@ Partial Public Class Form1
         If Me.WindowState = FormWindowState.Maximized Then
             [Global].booMainWindowMaximized = True
         Else
+            [Global].booMainWindowMaximized = False
             [Global].intMainWindowHorSize = Me.Width
             [Global].intMainWindowVerSize = Me.Height
             [Global].intMainWindowHorPosition = Me.Left
@@ -168,13 +169,12 @@ Quit_Sub2:
     End Sub
 
     ''' <summary>
-    ''' Switches real-time update off by swapping the two button images when it is on, and ticks the
-    ''' time filter. A reload follows only with autorun on.
+    ''' Switches real-time update off when it is on, and ticks the time filter. A reload follows
+    ''' only with autorun on.
     ''' </summary>
     Public Sub CheckTimeFiltersActivate()
         If ButtonRealTimeUpdateActive.Visible = True Then
-            ButtonRealTimeUpdateActive.Visible = False
-            ButtonRealTimeUpdateInactive.Visible = True
+            SetRealtimeUpdate(False)
             f.CheckTimeFilterActive.Checked = True
         End If
         If CheckBoxAutorunFilters.Checked = False Then GoTo Quit_Sub
@@ -264,7 +264,7 @@ Quit_Sub:
     Private Sub ButtonCancelLoading_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStopActive.Click
         dbOPS.Cancel()
         f.StatusBarPanelEntries.Text = Nothing
-        f.StatusBarPanelStatus.Text = "Cancelled"
+        f.StatusBarPanelStatus.Text = "Cancelling database query..."
         ButtonStopActivate(False)
     End Sub
 
