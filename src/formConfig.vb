@@ -72,6 +72,11 @@ Public Class formConfig
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
+        ' Sizes that do not fit their settings keep the dialog open with nothing stored.
+        If Not (Short.TryParse(TextBoxMaxDataLoad.Text, Nothing) And Integer.TryParse(TextBoxMaxSQLQuery.Text, Nothing)) Then
+            MsgBox("Default rows to display must be a whole number up to 32767, and max query search step a whole number.", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         ' Settings are written back before DataHandler.LoadData runs, so the reload uses the new
         ' values. If SaveData throws, neither the reload nor the close happens.
         SaveData()
@@ -84,6 +89,11 @@ Public Class formConfig
     ''' every identifier, not only the loads started here.
     ''' </summary>
     Dim WithEvents dbOPS As DatabaseOPS = DataHandler.dbOPS
+
+    Private Sub formConfig_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+        ' Unhooks RecordWaiting from the shared instance.
+        dbOPS = Nothing
+    End Sub
 
     Sub RecordWaiting(ByVal identifier As String, ByVal ds As DataSet) Handles dbOPS.Record_Waiting
         'Procedure is run when the background loading of data is completed
@@ -137,8 +147,8 @@ Public Class formConfig
         CheckBoxShowAmountOfRecordsPerSecond.Checked = Main_Program.[Global].booLoadAmountofRecordsPerSecond
         CheckBoxLoadHostProcess.Checked = Main_Program.[Global].booLoadHostProcessAtStartup
 
-        ' TextBoxMaxSQLQuery has no keystroke filter, so its text reaches CInt in SaveData as
-        ' typed.
+        ' TextBoxMaxSQLQuery has no keystroke filter, so its text reaches the check in ButtonOK_Click
+        ' as typed.
         TextBoxMaxDataLoad.Text = Main_Program.[Global].intMaxDataLoad.ToString
         TextBoxMaxSQLQuery.Text = Main_Program.[Global].intMaxSQLQuery.ToString
 
@@ -175,10 +185,8 @@ Public Class formConfig
         Main_Program.[Global].booLoadAmountofRecordsPerSecond = CheckBoxShowAmountOfRecordsPerSecond.Checked
         Main_Program.[Global].booLoadHostProcessAtStartup = CheckBoxLoadHostProcess.Checked
 
-        ' CShort caps this value at 32767. An empty box or a larger number throws here, so the
-        ' settings after this line are not stored and the dialog stays open.
+        ' ButtonOK_Click has checked that both sizes convert.
         Main_Program.[Global].intMaxDataLoad = CShort(TextBoxMaxDataLoad.Text)
-        ' CInt throws on empty or non-numeric text in the same way.
         Main_Program.[Global].intMaxSQLQuery = CInt(TextBoxMaxSQLQuery.Text)
     End Sub
 
