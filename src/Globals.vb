@@ -106,7 +106,8 @@ Public Class Globals
         ' not rethrow, so the caller gets a partly loaded object.
         Try
             'Retrieve registry values
-            strCurrentDirectory = System.Environment.CommandLine.Trim("""")
+            ' The program's own path, without the arguments that follow it on the command line.
+            strCurrentDirectory = System.Environment.GetCommandLineArgs()(0)
             ' Keeps the trailing backslash: C:\Tools\SyslogView.exe gives C:\Tools\. With no
             ' backslash at all, LastIndexOf gives -1 and the result is an empty string.
             strCurrentDirectory = strCurrentDirectory.Substring(0, strCurrentDirectory.LastIndexOf("\") + 1)

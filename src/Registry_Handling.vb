@@ -4,8 +4,8 @@ Module Registry_Handling
 
 
     ''' <summary>
-    ''' Returns 0 after storing the value and 1 when Value is Nothing. In both cases the subkey is
-    ''' opened for writing or created first.
+    ''' Returns 0 after storing the value and 1 when Value is Nothing or the write failed. In the
+    ''' first two cases the subkey is opened for writing or created first.
     ''' </summary>
     Public Function WriteRegistry(ByVal ParentKey As RegistryKey, ByVal SubKey As String, _
                                   ByVal ValueName As String, ByVal Value As Object) As Short
@@ -19,20 +19,23 @@ Module Registry_Handling
             End If
 
             If Value Is Nothing Then
+                RegKeyTemp.Close()
                 Return 1
             Else
                 RegKeyTemp.SetValue(ValueName, Value)
+                RegKeyTemp.Close()
                 Return 0
             End If
 
         Catch ex As Exception
             Exception_Procedure(ex)
+            Return 1
         End Try
     End Function
 
     ''' <summary>
     ''' Returns 0 and sets Value on success. Returns 1 and leaves Value untouched when the subkey or
-    ''' the value is missing, or when the value is DBNull.
+    ''' the value is missing, when the value is DBNull, or when the read failed.
     ''' </summary>
     Public Function ReadRegistry(ByVal ParentKey As RegistryKey, ByVal SubKey As String, _
                                  ByVal ValueName As String, ByRef Value As Object) As Short
@@ -47,6 +50,7 @@ Module Registry_Handling
             End If
 
             ReadData = RegKeyTemp.GetValue(ValueName)
+            RegKeyTemp.Close()
 
             If ReadData Is Nothing Then
                 Return 1
@@ -58,6 +62,7 @@ Module Registry_Handling
             End If
         Catch ex As Exception
             Exception_Procedure(ex)
+            Return 1
         End Try
     End Function
 
@@ -78,6 +83,7 @@ Module Registry_Handling
 
             ReDim Values(RegKeyTemp.GetValueNames.Length - 1)
             Values = RegKeyTemp.GetValueNames()
+            RegKeyTemp.Close()
             Return 0
         Catch ex As Exception
             ' Unlike the other helpers, errors here show a message box and return 1 instead of
