@@ -54,6 +54,8 @@ Public Class Check_Logs_Form
                 CheckedListBoxAlarms.Items.Add(str, False)
             Next
         End With
+
+        ResumeLayout()
     End Sub
 
     Private Sub ButtonAnalyze_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonAnalyze.Click

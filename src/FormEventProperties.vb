@@ -163,6 +163,9 @@ Public Class FormEventProperties
     ''' </summary>
     Private Sub ChangeIcon()
 
+        ' The image about to be replaced is released first.
+        If Not PictureBoxIcon.Image Is Nothing Then PictureBoxIcon.Image.Dispose()
+
         With TextBoxSeverity
 
             If .Text = "Debug" Or .Text = "Information" Then

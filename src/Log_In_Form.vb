@@ -159,9 +159,8 @@ Public Class Log_In_Form
             .Title = "  Select File To Open..."
         End With
 
-        'Initializes the open dialog and displays it
-        OpenFileDialog1.ShowDialog()
-        TextBoxAccessDatabase.Text = OpenFileDialog1.FileName
+        'Initializes the open dialog and displays it; Cancel keeps the previous path
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then TextBoxAccessDatabase.Text = OpenFileDialog1.FileName
 
         'Set focus to OK button
         ButtonLogin.Focus()
@@ -191,9 +190,9 @@ Public Class Log_In_Form
 
             If strODBCConnections IsNot Nothing Then
                 For X = 0 To (strDefinedODBC.Length - 1)
-                    If Array.IndexOf(strODBCConnections, strDefinedODBC(X)) <> -1 Then
+                    While Array.IndexOf(strODBCConnections, strDefinedODBC(X)) <> -1
                         Call KillArrayElement(strODBCConnections, CShort(Array.IndexOf(strODBCConnections, strDefinedODBC(X))))
-                    End If
+                    End While
                 Next
             End If
 

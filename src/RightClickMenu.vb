@@ -132,9 +132,8 @@ Module RightClickMenu
         'Set severity
         Main_Program.f.ComboBoxSeverity.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(4).Text
         ' FindString matches by prefix and returns the first facility item whose text starts with
-        ' the column text. If none matches, it returns -1 and Items(-1) throws, and nothing in
-        ' this handler catches that.
-        Main_Program.f.ComboBoxFacility.Text = CStr(Main_Program.f.ComboBoxFacility.Items(Main_Program.f.ComboBoxFacility.FindString(Main_Program.f.ListView1.SelectedItems(0).SubItems(3).Text)))
+        ' the column text. If none matches, it returns -1 and item 0, "Any", is taken.
+        Main_Program.f.ComboBoxFacility.Text = CStr(Main_Program.f.ComboBoxFacility.Items(Math.Max(0, Main_Program.f.ComboBoxFacility.FindString(Main_Program.f.ListView1.SelectedItems(0).SubItems(3).Text))))
         Main_Program.f.ComboBoxSeverityUpDown.Text = "="
         Main_Program.f.ComboBoxProcess.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(7).Text
         Main_Program.f.TextBoxMessage.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(8).Text
@@ -152,7 +151,7 @@ Module RightClickMenu
             ' reaches a visible control.
             createFilterForm.Show()
             createFilterForm.ComboBoxSeverity.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(4).Text
-            createFilterForm.ComboBoxFacility.Text = CStr(Main_Program.f.ComboBoxFacility.Items(Main_Program.f.ComboBoxFacility.FindString(Main_Program.f.ListView1.SelectedItems(0).SubItems(3).Text)))
+            createFilterForm.ComboBoxFacility.Text = CStr(Main_Program.f.ComboBoxFacility.Items(Math.Max(0, Main_Program.f.ComboBoxFacility.FindString(Main_Program.f.ListView1.SelectedItems(0).SubItems(3).Text))))
             createFilterForm.ComboBoxSeverityUpDown.Text = "="
             createFilterForm.ComboBoxProcess.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(7).Text
             createFilterForm.TextBoxMessage.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(8).Text
@@ -175,7 +174,7 @@ Module RightClickMenu
             Dim createAlarmForm As New Create_Alarm_Form
             createAlarmForm.Show()
             createAlarmForm.ComboBoxSeverity.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(4).Text
-            createAlarmForm.ComboBoxFacility.Text = CStr(Main_Program.f.ComboBoxFacility.Items(Main_Program.f.ComboBoxFacility.FindString(Main_Program.f.ListView1.SelectedItems(0).SubItems(3).Text)))
+            createAlarmForm.ComboBoxFacility.Text = CStr(Main_Program.f.ComboBoxFacility.Items(Math.Max(0, Main_Program.f.ComboBoxFacility.FindString(Main_Program.f.ListView1.SelectedItems(0).SubItems(3).Text))))
             createAlarmForm.ComboBoxSeverityUpDown.Text = "="
             createAlarmForm.ComboBoxProcess.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(7).Text
             createAlarmForm.TextBoxMessage.Text = Main_Program.f.ListView1.SelectedItems(0).SubItems(8).Text
