@@ -32,8 +32,26 @@ Public Class FilterTests
                    Using edit As New Edit_Filter_Form()
                        edit.Show()
                        Assert.Equal({"test-filter"}, edit.CheckedListBoxFilters.Items.Cast(Of String))
+                       ' Filters saved from the editor that Edit and New open are listed once it closes.
                        edit.CheckedListBoxFilters.SetItemChecked(0, True)
-                       edit.ButtonDelete.PerformClick()
+                       Answer(Of Create_Filter_Form)(Sub(editor)
+                                                         editor.TextBoxFiltername.Text = "test-filter-copy"
+                                                         editor.ButtonSaveAndExit.PerformClick()
+                                                     End Sub)
+                       edit.ButtonEdit.PerformClick()
+                       Assert.Equal({"test-filter", "test-filter-copy"}, edit.CheckedListBoxFilters.Items.Cast(Of String))
+                       Assert.Equal(" HEADER_HOST in ('test-saved-filter')", dynDynamicFilters.GetCode("test-filter-copy"))
+                       Answer(Of Create_Filter_Form)(Sub(editor)
+                                                         editor.TextBoxFiltername.Text = "test-filter-new"
+                                                         editor.TextBoxSQLQuery.Text = "SEVERITY = 1"
+                                                         editor.ButtonSaveAndExit.PerformClick()
+                                                     End Sub)
+                       edit.ButtonNew.PerformClick()
+                       Assert.Equal({"test-filter", "test-filter-copy", "test-filter-new"}, edit.CheckedListBoxFilters.Items.Cast(Of String))
+                       For i As Integer = 1 To 3
+                           edit.CheckedListBoxFilters.SetItemChecked(0, True)
+                           edit.ButtonDelete.PerformClick()
+                       Next
                        Assert.Equal(0, edit.CheckedListBoxFilters.Items.Count)
                        edit.Close()
                    End Using

@@ -9,6 +9,7 @@ Public Class MainListTests
                    [Global].colErrorBackColor = Color.Red
                    [Global].colEmergencyForeColor = Color.Red
                    Try
+                       Dim blankId As Integer = AddEntry(6, "test-list", "")
                        Dim emergencyId As Integer = AddEntry(0, "test-list", "power failed")
                        Dim errorId As Integer = AddEntry(3, "test-list", "disk failed")
                        Dim infoId As Integer = AddEntry(6, "test-list", "job ran")
@@ -21,9 +22,14 @@ Public Class MainListTests
                        Assert.Equal({0, 2, 2}, {info.ImageIndex, failure.ImageIndex, emergency.ImageIndex})
                        Assert.Equal(Color.Red.ToArgb, failure.BackColor.ToArgb)
                        Assert.Equal(Color.Red.ToArgb, emergency.ForeColor.ToArgb)
+                       Assert.Equal({blankId.ToString, ""}, {f.ListView1.Items(3).Text, f.ListView1.Items(3).SubItems(8).Text})
                        Assert.Equal("200 posts loaded", f.StatusBarPanelEntries.Text)
                        Dim total As String = "Total posts: " & CStr(Exec("SELECT count(*) FROM SYSLOG"))
                        WaitFor(Function() f.StatusPanelTotalEntries.Text = total, total)
+                       ' A count with no row to read, as on an empty table, leaves the value as it was.
+                       Dim value As Object = "kept"
+                       dbOPS.LoadValue(value, "select id from syslog where id = -1", Db.DSN)
+                       Assert.Equal("kept", value)
                    Finally
                        [Global].colErrorBackColor = Color.White
                        [Global].colEmergencyForeColor = Color.Black
@@ -69,7 +75,11 @@ Public Class MainListTests
                    AddEntry(6, "test-time", "outside", time:=at.AddHours(-2))
                    f.DateTimePicker2.Value = at.AddMinutes(30)
                    f.DateTimePicker1.Value = at.AddMinutes(-30)
-                   f.CheckTimeFilterActive.Checked = True
+                   ' Ticking the time filter switches real-time update off, so no update replaces the range.
+                   f.SetRealtimeUpdate(True)
+                   f.CheckTimeFiltersActivate()
+                   Assert.True(f.CheckTimeFilterActive.Checked)
+                   Assert.False([Global].booRealTimeUpdate)
                    Reload()
                    Assert.Equal({wanted.ToString}, ShownIds())
                End Sub)
@@ -106,6 +116,19 @@ Public Class MainListTests
                    Finally
                        [Global].intMaxDataLoad = 200
                    End Try
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub BatchWhoseRowsFailToLoadStillEndsTheLoad()
+        Ui.Run(Sub()
+                   ' The rows fail after their count succeeded; with the first error already shown
+                   ' the load goes on without them and ends.
+                   f.StatusBarPanelStatus.Text = ""
+                   WithErrorWindowHeld(Sub()
+                                           dbOPS.ThreadLoadBatchData("test-failing", "SELECT * FROM SYSLOG WHERE no_such_column = 1", _
+                                                                     "SELECT count(*) FROM SYSLOG", Db.DSN, 10, -1, -1)
+                                           WaitFor(Function() f.StatusBarPanelStatus.Text = "Loading complete" AndAlso Not dbOPS.Busy, "the load to end")
+                                       End Sub)
                End Sub)
     End Sub
 
@@ -175,6 +198,17 @@ Public Class MainListTests
                    f.ListView1.ContextMenu.MenuItems(1).PerformClick()
                    WaitLoaded()
                    Assert.Equal({second.ToString, first.ToString}, ShownIds())
+                   ' A facility code the list does not name looks up any facility.
+                   Dim odd As Integer = AddEntry(4, "test-similar", "fan odd", tag:="test-fan")
+                   Exec("UPDATE SYSLOG SET FACILITY = 24 WHERE ID = ?", odd)
+                   f.ClearQuickfilters()
+                   Reload()
+                   f.ListView1.Items(0).Selected = True
+                   RightClickMenu.ShowMenu()
+                   f.ListView1.ContextMenu.MenuItems(1).PerformClick()
+                   WaitLoaded()
+                   Assert.Equal("Any", f.ComboBoxFacility.Text)
+                   Assert.Equal({odd.ToString}, ShownIds())
                End Sub)
     End Sub
 
@@ -227,7 +261,16 @@ Public Class MainListTests
                        WaitFor(Function() frm.ButtonUpdateNow.Enabled AndAlso f.ComboBoxHost.Items.Contains("test-options"), "the updated host list")
                        frm.CheckBoxID.Checked = False
                        frm.CheckBoxShowIcons.Checked = False
-                       frm.TextBoxMaxDataLoad.Text = "7"
+                       ' Sizes that do not fit are refused with a message, and nothing is stored.
+                       Dim window As String = frm.TextBoxMaxSQLQuery.Text
+                       For Each sizes As String() In {({"40000", "50000"}), ({"7", ""})}
+                           frm.TextBoxMaxDataLoad.Text = sizes(0) : frm.TextBoxMaxSQLQuery.Text = sizes(1)
+                           Answer(Of Form)(Sub(message) message.Close())
+                           frm.ButtonOK.PerformClick()
+                           Assert.True(frm.Visible)
+                           Assert.True([Global].booShowID)
+                       Next
+                       frm.TextBoxMaxSQLQuery.Text = window
                        frm.ButtonOK.PerformClick()
                        WaitLoaded()
                        Assert.Equal(7, f.ListView1.Items.Count)
@@ -255,9 +298,16 @@ Public Class MainListTests
                        InitializeFiltersHosts()
                        Assert.Equal({"Any"}.Concat(hosts), f.ComboBoxHost.Items.Cast(Of String))
                        Assert.True(f.ComboBoxProcess.Items.Contains("test-app"))
+                       ' Without the files the lists are not loaded, and that filters nothing.
+                       IO.File.Delete("hosts.dat") : IO.File.Delete("processes.dat")
+                       InitializeFiltersHosts()
+                       Assert.Equal({"Not Loaded", "Not Loaded"}, {f.ComboBoxHost.Text, f.ComboBoxProcess.Text})
+                       Reload()
+                       Assert.Equal(200, f.ListView1.Items.Count)
                    Finally
                        [Global].booLoadHostProcessAtStartup = True
                        IO.File.Delete("hosts.dat") : IO.File.Delete("processes.dat")
+                       LoadHostLists("test-saved")
                    End Try
                End Sub)
     End Sub

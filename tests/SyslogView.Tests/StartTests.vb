@@ -25,31 +25,31 @@ Public Class StartTests
 
     <Fact> Public Sub DebugLogsTakeEveryEntryWhenThreadsWriteAtOnce()
         Ui.Run(Sub()
-                   Dim program As Type = GetType(Globals).Assembly.GetType("SyslogView.Main_Program")
-                   Dim errorField As Reflection.FieldInfo = program.GetField("frmError", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-                   ' A FormError already held keeps Exception_Procedure from opening a modal one;
-                   ' a write that is not retried is then simply missing from the log.
-                   Dim held As New FormError()
-                   errorField.SetValue(Nothing, held)
+                   ' A write that is not retried goes to Exception_Procedure, which opens nothing
+                   ' here; the entry is then simply missing from the log.
                    IO.File.Delete("general.log") : IO.File.Delete("database.log")
                    DEBUGGING = True
                    Dim writers As New List(Of Threading.Thread)
                    Try
-                       For Each name As String In {"a", "b"}
-                           Dim writer As String = name
-                           writers.Add(New Threading.Thread(Sub()
-                                                                For i As Integer = 1 To 300
-                                                                    WriteToLog("<" & writer & i & ">")
-                                                                    Ui.Invoke(dbOPS, "WriteToDBPerfLog", "<" & writer & i & ">", CShort(1), "0")
-                                                                Next
-                                                            End Sub))
-                       Next
-                       writers.ForEach(Sub(t) t.Start())
-                       Assert.True(writers.TrueForAll(Function(t) t.Join(TimeSpan.FromSeconds(60))), "the writers did not finish")
+                       WithErrorWindowHeld(Sub()
+                                               For Each name As String In {"a", "b"}
+                                                   Dim writer As String = name
+                                                   writers.Add(New Threading.Thread(Sub()
+                                                                                        For i As Integer = 1 To 300
+                                                                                            WriteToLog("<" & writer & i & ">")
+                                                                                            Ui.Invoke(dbOPS, "WriteToDBPerfLog", "<" & writer & i & ">", 1, "0", 0)
+                                                                                        Next
+                                                                                    End Sub))
+                                               Next
+                                               writers.ForEach(Sub(t) t.Start())
+                                               Assert.True(writers.TrueForAll(Function(t) t.Join(TimeSpan.FromSeconds(60))), "the writers did not finish")
+                                               ' A log that stays locked is given up on instead of retried without end.
+                                               Using locked As New IO.FileStream("general.log", IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
+                                                   WriteToLog("<locked>")
+                                               End Using
+                                           End Sub)
                    Finally
                        DEBUGGING = False
-                       errorField.SetValue(Nothing, Nothing)
-                       held.Dispose()
                    End Try
                    Dim general As String = IO.File.ReadAllText("general.log"), database As String = IO.File.ReadAllText("database.log")
                    For Each name As String In {"a", "b"}
@@ -58,6 +58,7 @@ Public Class StartTests
                            Assert.Contains("<" & name & i & ">", database)
                        Next
                    Next
+                   Assert.DoesNotContain("<locked>", general)
                End Sub)
     End Sub
 
@@ -73,6 +74,15 @@ Public Class StartTests
                        Assert.Equal(12345, loaded.intMaxSQLQuery)
                        Assert.Equal(Color.Yellow.ToArgb(), loaded.colWarningBackColor.ToArgb())
                        Assert.Equal(New Integer() {-1, 255}, loaded.colCustomColors)
+                       ' A key that cannot be read or written reports the failure.
+                       Dim closed As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\SyslogViewTest")
+                       closed.Close()
+                       Dim value As Object = "kept"
+                       WithErrorWindowHeld(Sub()
+                                               Assert.Equal(1S, WriteRegistry(closed, "Sub", "Name", "value"))
+                                               Assert.Equal(1S, ReadRegistry(closed, "Sub", "Name", value))
+                                           End Sub)
+                       Assert.Equal("kept", value)
                    Finally
                        [Global].intMaxSQLQuery = maxQuery
                        [Global].colWarningBackColor = Color.White
@@ -102,6 +112,14 @@ Public Class StartTests
                    Using login As New Log_In_Form()
                        Dim args() As Object = {""}
                        Assert.True(CBool(Ui.Invoke(login, "CheckLogin", args)))
+                       ' A failing query does not keep its connection to the server open.
+                       Const open As String = "SELECT count(*) FROM pg_stat_activity WHERE usename = 'syslog'"
+                       GC.Collect() : GC.WaitForPendingFinalizers()
+                       Dim before As Long = CLng(Exec(open))
+                       For i As Integer = 1 To 3
+                           Assert.False(dbOPS.CheckSyntax("select * from no_such_table", Db.DSN, CStr(args(0))))
+                       Next
+                       WaitFor(Function() CLng(Exec(open)) = before, "the connections to close", 10)
                        Try
                            [Global].strDSNString = "dsn=NoSuchSource"
                            Assert.False(CBool(Ui.Invoke(login, "CheckLogin", args)))

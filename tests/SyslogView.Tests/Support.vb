@@ -48,6 +48,37 @@ Friend Module Ui
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Answers the next modal window of type T from inside its own message loop, as a user would.
+    ''' </summary>
+    Sub Answer(Of T As Form)(ByVal answerWith As Action(Of T))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim shown As T = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(x) x.Visible AndAlso x.Modal)
+                                   If shown Is Nothing Then Return
+                                   timer.Dispose()
+                                   answerWith(shown)
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Runs body while an error window is already held, so Exception_Procedure opens no modal one,
+    ''' as after a first error.
+    ''' </summary>
+    Sub WithErrorWindowHeld(ByVal body As Action)
+        Dim errorField As FieldInfo = GetType(Globals).Assembly.GetType("SyslogView.Main_Program") _
+            .GetField("frmError", BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim held As New FormError()
+        errorField.SetValue(Nothing, held)
+        Try
+            body()
+        Finally
+            errorField.SetValue(Nothing, Nothing)
+            held.Dispose()
+        End Try
+    End Sub
+
     Function Invoke(ByVal target As Object, ByVal method As String, ParamArray args() As Object) As Object
         Dim type As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())
         Return type.GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static) _
