@@ -77,6 +77,7 @@ Public Class StartTests
                        ' A key that cannot be read or written reports the failure.
                        Dim closed As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\SyslogViewTest")
                        closed.Close()
+                       Registry.CurrentUser.DeleteSubKey("Software\SyslogViewTest")
                        Dim value As Object = "kept"
                        WithErrorWindowHeld(Sub()
                                                Assert.Equal(1S, WriteRegistry(closed, "Sub", "Name", "value"))
