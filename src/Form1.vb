@@ -15,16 +15,15 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Each of these five flags belongs to one quickfilter combo box: i1 Severity, i2 Host, i3
-    ''' Facility, i4 SeverityUpDown, i5 Process. While a flag is 0, the next SelectedIndexChanged of
-    ''' its box is swallowed without a reload. Every exit path of the handler sets the flag to 1, so
-    ''' only that first event is ignored.
+    ''' Each of these five flags belongs to the quickfilter combo box in its name. While a flag is
+    ''' 0, the next SelectedIndexChanged of its box is swallowed without a reload. Every exit path
+    ''' of the handler sets the flag to 1, so only that first event is ignored.
     ''' </summary>
-    Dim i1 As Short = 0
-    Public i2 As Short = 0
-    Dim i3 As Short = 0
-    Dim i4 As Short = 0
-    Public i5 As Short = 0
+    Dim intSeverityReady As Short = 0
+    Public intHostReady As Short = 0
+    Dim intFacilityReady As Short = 0
+    Dim intSeverityUpDownReady As Short = 0
+    Public intProcessReady As Short = 0
 
     Private Sub SaveWindowPosition()
         ' When maximized, only the flag is stored, so the saved bounds are not overwritten by the
@@ -47,7 +46,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ComboBoxSeverity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxSeverity.SelectedIndexChanged
-        If i1 = 0 Then GoTo Quit_Sub
+        If intSeverityReady = 0 Then GoTo Quit_Sub
         ' ClearQuickfilters sets this while it rewrites several boxes, so one clear does not start
         ' a reload for each box it changes.
         If booProgramChangingQuickfilters = True Then GoTo Quit_Sub
@@ -55,47 +54,47 @@ Partial Public Class Form1
         ListView1.Focus()
         Reload_Grid(False)
 Quit_Sub:
-        i1 = 1
+        intSeverityReady = 1
     End Sub
 
     Private Sub ComboBoxFacility_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxFacility.SelectedIndexChanged
-        If i3 = 0 Then GoTo Quit_Sub
+        If intFacilityReady = 0 Then GoTo Quit_Sub
         If booProgramChangingQuickfilters = True Then GoTo Quit_Sub
         If CheckBoxAutorunFilters.Checked = False Then GoTo Quit_Sub
         ListView1.Focus()
         Reload_Grid(False)
 Quit_Sub:
-        i3 = 1
+        intFacilityReady = 1
     End Sub
 
     Private Sub ComboBoxHost_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxHost.SelectedIndexChanged
-        If i2 = 0 Then GoTo Quit_Sub
+        If intHostReady = 0 Then GoTo Quit_Sub
         If booProgramChangingQuickfilters = True Then GoTo Quit_Sub
         If CheckBoxAutorunFilters.Checked = False Then GoTo Quit_Sub
         ListView1.Focus()
         Reload_Grid(False)
 Quit_Sub:
-        i2 = 1
+        intHostReady = 1
     End Sub
 
     Private Sub ComboBoxSeverityUpDown_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxSeverityUpDown.SelectedIndexChanged
-        If i4 = 0 Then GoTo Quit_Sub
+        If intSeverityUpDownReady = 0 Then GoTo Quit_Sub
         If booProgramChangingQuickfilters = True Then GoTo Quit_Sub
         If CheckBoxAutorunFilters.Checked = False Then GoTo Quit_Sub
         ListView1.Focus()
         Reload_Grid(False)
 Quit_Sub:
-        i4 = 1
+        intSeverityUpDownReady = 1
     End Sub
 
     Private Sub ComboBoxProcess_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxProcess.SelectedIndexChanged
-        If i5 = 0 Then GoTo Quit_Sub
+        If intProcessReady = 0 Then GoTo Quit_Sub
         If booProgramChangingQuickfilters = True Then GoTo Quit_Sub
         If CheckBoxAutorunFilters.Checked = False Then GoTo Quit_Sub
         ListView1.Focus()
         Reload_Grid(False)
 Quit_Sub:
-        i5 = 1
+        intProcessReady = 1
     End Sub
 
     ''' <summary>

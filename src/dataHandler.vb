@@ -114,7 +114,7 @@ Module DataHandler
                                 For i = 0 To ds.Tables(0).Rows.Count - 1
                                     .Items.Add(ds.Tables(0).Rows(i)("HEADER_HOST"))
                                 Next
-                                f.i2 = 0
+                                f.intHostReady = 0
                                 .SelectedItem = "Any"
                                 .EndUpdate()
                                 .Enabled = True
@@ -129,7 +129,7 @@ Module DataHandler
                                 For i = 0 To ds.Tables(0).Rows.Count - 1
                                     .Items.Add(ds.Tables(0).Rows(i)("MSG_TAG"))
                                 Next
-                                f.i5 = 0
+                                f.intProcessReady = 0
                                 .SelectedItem = "Any"
                                 .EndUpdate()
                                 .Enabled = True

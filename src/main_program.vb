@@ -170,8 +170,8 @@ Module Main_Program
             If [Global].TABLE_NAME = "SYSLOG" Then 'Only applied to the raw database table
                 f.ComboBoxProcess.Items.Clear()
                 f.ComboBoxHost.Items.Clear()
-                f.i2 = 0
-                f.i5 = 0
+                f.intHostReady = 0
+                f.intProcessReady = 0
 
                 f.ComboBoxProcess.Items.Add("Not Loaded")
                 f.ComboBoxHost.Items.Add("Not Loaded")
@@ -193,7 +193,7 @@ Module Main_Program
                 ' enables the list.
                 If System.IO.File.Exists(strFilename) = True Then
                     f.ComboBoxHost.Items.Clear()
-                    f.i2 = 0
+                    f.intHostReady = 0
                     f.ComboBoxHost.Items.Add("Any")
                     f.ComboBoxHost.SelectedItem = "Any"
                     Dim strReader As New System.IO.StreamReader(strFilename)
@@ -209,7 +209,7 @@ Module Main_Program
                 strFilename = "processes.dat"
                 If System.IO.File.Exists(strFilename) = True Then
                     f.ComboBoxProcess.Items.Clear()
-                    f.i5 = 0
+                    f.intProcessReady = 0
                     f.ComboBoxProcess.Items.Add("Any")
                     f.ComboBoxProcess.SelectedItem = "Any"
                     Dim strReader2 As New System.IO.StreamReader(strFilename)
@@ -226,8 +226,8 @@ Module Main_Program
                 ' SQLCommand adds no host or process filter.
                 f.ComboBoxProcess.Items.Clear()
                 f.ComboBoxHost.Items.Clear()
-                f.i2 = 0
-                f.i5 = 0
+                f.intHostReady = 0
+                f.intProcessReady = 0
 
                 f.ComboBoxProcess.Items.Add("Loading, please wait")
                 f.ComboBoxHost.Items.Add("Loading, please wait")
@@ -253,7 +253,7 @@ Module Main_Program
         For i As Short = 0 To ds.Tables(0).Rows.Count - 1
             f.ComboBoxHost.Items.Add(ds.Tables(0).Rows(i).Item("HEADER_HOST"))
         Next
-        f.i2 = 0
+        f.intHostReady = 0
         f.ComboBoxHost.SelectedItem = "Any"
         f.ComboBoxHost.EndUpdate() : f.ComboBoxHost.Enabled = True
     End Sub
@@ -264,7 +264,7 @@ Module Main_Program
         For i As Short = 0 To ds.Tables(0).Rows.Count - 1
             f.ComboBoxProcess.Items.Add(ds.Tables(0).Rows(i).Item("MSG_TAG"))
         Next
-        f.i5 = 0
+        f.intProcessReady = 0
         f.ComboBoxProcess.SelectedItem = "Any"
         f.ComboBoxProcess.EndUpdate() : f.ComboBoxProcess.Enabled = True
     End Sub
