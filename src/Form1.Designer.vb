@@ -27,7 +27,7 @@ Partial Class Form1
     'Do not modify it using the code editor.
 
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemHelp As System.Windows.Forms.MenuItem
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
@@ -38,10 +38,10 @@ Partial Class Form1
     Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
     Friend WithEvents MenuItemCreateFilters As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemFilterSeparator As System.Windows.Forms.MenuItem
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents CheckTimeFilterActive As System.Windows.Forms.CheckBox
-    Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemCheckAlarmLogs As System.Windows.Forms.MenuItem
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents ComboBoxProcess As System.Windows.Forms.ComboBox
     Friend WithEvents MenuItemEditFilters As System.Windows.Forms.MenuItem
@@ -51,10 +51,10 @@ Partial Class Form1
     Friend WithEvents StatusBarPanelStatus As System.Windows.Forms.StatusBarPanel
     Friend WithEvents StatusBarPanel1 As System.Windows.Forms.StatusBarPanel
     Friend WithEvents TimerPopup As System.Windows.Forms.Timer
-    Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem13 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem14 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemExit As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemEdit As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemCopy As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemContents As System.Windows.Forms.MenuItem
     Friend WithEvents Loading_On As System.Windows.Forms.PictureBox
     Friend WithEvents Loading_Off As System.Windows.Forms.PictureBox
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
@@ -65,7 +65,7 @@ Partial Class Form1
     Friend WithEvents MenuItemFile As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemFilter As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemPopupManager As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItemBackup As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemDatabase As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemAlarm As System.Windows.Forms.MenuItem
     Friend WithEvents ComboBoxSeverity As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBoxSeverityUpDown As System.Windows.Forms.ComboBox
@@ -76,7 +76,7 @@ Partial Class Form1
     Friend WithEvents ButtonStopActive As System.Windows.Forms.Button
     Friend WithEvents ButtonLoadActive As System.Windows.Forms.Button
     Friend WithEvents ButtonClearQuickfiltersInactive As System.Windows.Forms.Button
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemSwitchTo As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemMainDatabase As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemStorageDatabase As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemTemporaryDatabase As System.Windows.Forms.MenuItem
@@ -100,27 +100,27 @@ Partial Class Form1
         Me.TimerUpdate = New System.Windows.Forms.Timer(Me.components)
         Me.MainMenu1 = New System.Windows.Forms.MainMenu(Me.components)
         Me.MenuItemFile = New System.Windows.Forms.MenuItem
-        Me.MenuItem11 = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
-        Me.MenuItem13 = New System.Windows.Forms.MenuItem
+        Me.MenuItemExit = New System.Windows.Forms.MenuItem
+        Me.MenuItemEdit = New System.Windows.Forms.MenuItem
+        Me.MenuItemCopy = New System.Windows.Forms.MenuItem
         Me.MenuItemFilter = New System.Windows.Forms.MenuItem
         Me.MenuItemCreateFilters = New System.Windows.Forms.MenuItem
         Me.MenuItemEditFilters = New System.Windows.Forms.MenuItem
-        Me.MenuItem6 = New System.Windows.Forms.MenuItem
+        Me.MenuItemFilterSeparator = New System.Windows.Forms.MenuItem
         Me.MenuItemAlarm = New System.Windows.Forms.MenuItem
         Me.MenuItemCreateAlarm = New System.Windows.Forms.MenuItem
         Me.MenuItemEditAlarmRules = New System.Windows.Forms.MenuItem
-        Me.MenuItem12 = New System.Windows.Forms.MenuItem
+        Me.MenuItemCheckAlarmLogs = New System.Windows.Forms.MenuItem
         Me.MenuItemPopupManager = New System.Windows.Forms.MenuItem
-        Me.MenuItemBackup = New System.Windows.Forms.MenuItem
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem
+        Me.MenuItemDatabase = New System.Windows.Forms.MenuItem
+        Me.MenuItemSwitchTo = New System.Windows.Forms.MenuItem
         Me.MenuItemMainDatabase = New System.Windows.Forms.MenuItem
         Me.MenuItemStorageDatabase = New System.Windows.Forms.MenuItem
         Me.MenuItemTemporaryDatabase = New System.Windows.Forms.MenuItem
         Me.MenuItemTools = New System.Windows.Forms.MenuItem
         Me.MenuItemOptions = New System.Windows.Forms.MenuItem
-        Me.MenuItem5 = New System.Windows.Forms.MenuItem
-        Me.MenuItem14 = New System.Windows.Forms.MenuItem
+        Me.MenuItemHelp = New System.Windows.Forms.MenuItem
+        Me.MenuItemContents = New System.Windows.Forms.MenuItem
         Me.MenuItemAbout = New System.Windows.Forms.MenuItem
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
@@ -183,34 +183,34 @@ Partial Class Form1
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemFile, Me.MenuItem2, Me.MenuItemFilter, Me.MenuItemAlarm, Me.MenuItemBackup, Me.MenuItemTools, Me.MenuItem5})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemFile, Me.MenuItemEdit, Me.MenuItemFilter, Me.MenuItemAlarm, Me.MenuItemDatabase, Me.MenuItemTools, Me.MenuItemHelp})
         '
         'MenuItemFile
         '
         Me.MenuItemFile.Index = 0
-        Me.MenuItemFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem11})
+        Me.MenuItemFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemExit})
         Me.MenuItemFile.Text = "File"
         '
-        'MenuItem11
+        'MenuItemExit
         '
-        Me.MenuItem11.Index = 0
-        Me.MenuItem11.Text = "Exit"
+        Me.MenuItemExit.Index = 0
+        Me.MenuItemExit.Text = "Exit"
         '
-        'MenuItem2
+        'MenuItemEdit
         '
-        Me.MenuItem2.Index = 1
-        Me.MenuItem2.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem13})
-        Me.MenuItem2.Text = "Edit"
+        Me.MenuItemEdit.Index = 1
+        Me.MenuItemEdit.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemCopy})
+        Me.MenuItemEdit.Text = "Edit"
         '
-        'MenuItem13
+        'MenuItemCopy
         '
-        Me.MenuItem13.Index = 0
-        Me.MenuItem13.Text = "Copy"
+        Me.MenuItemCopy.Index = 0
+        Me.MenuItemCopy.Text = "Copy"
         '
         'MenuItemFilter
         '
         Me.MenuItemFilter.Index = 2
-        Me.MenuItemFilter.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemCreateFilters, Me.MenuItemEditFilters, Me.MenuItem6})
+        Me.MenuItemFilter.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemCreateFilters, Me.MenuItemEditFilters, Me.MenuItemFilterSeparator})
         Me.MenuItemFilter.Text = "Filter"
         '
         'MenuItemCreateFilters
@@ -223,15 +223,15 @@ Partial Class Form1
         Me.MenuItemEditFilters.Index = 1
         Me.MenuItemEditFilters.Text = "Edit"
         '
-        'MenuItem6
+        'MenuItemFilterSeparator
         '
-        Me.MenuItem6.Index = 2
-        Me.MenuItem6.Text = "-"
+        Me.MenuItemFilterSeparator.Index = 2
+        Me.MenuItemFilterSeparator.Text = "-"
         '
         'MenuItemAlarm
         '
         Me.MenuItemAlarm.Index = 3
-        Me.MenuItemAlarm.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemCreateAlarm, Me.MenuItemEditAlarmRules, Me.MenuItem12, Me.MenuItemPopupManager})
+        Me.MenuItemAlarm.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemCreateAlarm, Me.MenuItemEditAlarmRules, Me.MenuItemCheckAlarmLogs, Me.MenuItemPopupManager})
         Me.MenuItemAlarm.Text = "Alarm"
         '
         'MenuItemCreateAlarm
@@ -244,27 +244,27 @@ Partial Class Form1
         Me.MenuItemEditAlarmRules.Index = 1
         Me.MenuItemEditAlarmRules.Text = "Edit"
         '
-        'MenuItem12
+        'MenuItemCheckAlarmLogs
         '
-        Me.MenuItem12.Index = 2
-        Me.MenuItem12.Text = "Check Alarm Logs"
+        Me.MenuItemCheckAlarmLogs.Index = 2
+        Me.MenuItemCheckAlarmLogs.Text = "Check Alarm Logs"
         '
         'MenuItemPopupManager
         '
         Me.MenuItemPopupManager.Index = 3
         Me.MenuItemPopupManager.Text = "Alarm Manager"
         '
-        'MenuItemBackup
+        'MenuItemDatabase
         '
-        Me.MenuItemBackup.Index = 4
-        Me.MenuItemBackup.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem3})
-        Me.MenuItemBackup.Text = "Database"
+        Me.MenuItemDatabase.Index = 4
+        Me.MenuItemDatabase.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemSwitchTo})
+        Me.MenuItemDatabase.Text = "Database"
         '
-        'MenuItem3
+        'MenuItemSwitchTo
         '
-        Me.MenuItem3.Index = 0
-        Me.MenuItem3.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemMainDatabase, Me.MenuItemStorageDatabase, Me.MenuItemTemporaryDatabase})
-        Me.MenuItem3.Text = "Switch to..."
+        Me.MenuItemSwitchTo.Index = 0
+        Me.MenuItemSwitchTo.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemMainDatabase, Me.MenuItemStorageDatabase, Me.MenuItemTemporaryDatabase})
+        Me.MenuItemSwitchTo.Text = "Switch to..."
         '
         'MenuItemMainDatabase
         '
@@ -292,16 +292,16 @@ Partial Class Form1
         Me.MenuItemOptions.Index = 0
         Me.MenuItemOptions.Text = "Options"
         '
-        'MenuItem5
+        'MenuItemHelp
         '
-        Me.MenuItem5.Index = 6
-        Me.MenuItem5.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem14, Me.MenuItemAbout})
-        Me.MenuItem5.Text = "Help"
+        Me.MenuItemHelp.Index = 6
+        Me.MenuItemHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemContents, Me.MenuItemAbout})
+        Me.MenuItemHelp.Text = "Help"
         '
-        'MenuItem14
+        'MenuItemContents
         '
-        Me.MenuItem14.Index = 0
-        Me.MenuItem14.Text = "Contents"
+        Me.MenuItemContents.Index = 0
+        Me.MenuItemContents.Text = "Contents"
         '
         'MenuItemAbout
         '

@@ -199,7 +199,7 @@ Quit_Sub:
         frm.Dispose()
     End Sub
 
-    Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
+    Private Sub MenuItemCheckAlarmLogs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemCheckAlarmLogs.Click
         Dim frm As New Check_Logs_Form
         frm.Show()
     End Sub
@@ -271,16 +271,16 @@ Quit_Sub:
         Check_Popup()
     End Sub
 
-    Private Sub MenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem11.Click
+    Private Sub MenuItemExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExit.Click
         Me.Close()
     End Sub
 
-    Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
+    Private Sub MenuItemCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemCopy.Click
         CopyRow()
     End Sub
 
 
-    Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
+    Private Sub MenuItemContents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemContents.Click
         Dim h As New HelpProvider
         h.HelpNamespace = "Datagram SyslogView manual.pdf"
         Help.ShowHelp(Me, h.HelpNamespace)

@@ -104,7 +104,7 @@ Public Class AlarmTests
         Ui.Run(Sub()
                    Dim entry As Integer = AddEntry(1, "test-log", "alert")
                    AddTriggeredAlarm("test-log-rule", entry.ToString)
-                   f.MenuItem12.PerformClick()
+                   f.MenuItemCheckAlarmLogs.PerformClick()
                    Dim frm As Check_Logs_Form = Opened(Of Check_Logs_Form)()
                    Assert.EndsWith("   test-log-rule", CStr(frm.CheckedListBoxAlarms.Items(0)))
                    frm.CheckedListBoxAlarms.SelectedIndex = 0

@@ -158,7 +158,7 @@ Public Class MainListTests
                    Reload()
                    f.ListView1.Items(0).Selected = True
                    f.ListView1.Items(1).Selected = True
-                   f.MenuItem13.PerformClick()
+                   f.MenuItemCopy.PerformClick()
                    Dim lines() As String = Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
                    Assert.Equal(3, lines.Length)
                    Assert.StartsWith("ID" & vbTab & "SyslogTime", lines(0))

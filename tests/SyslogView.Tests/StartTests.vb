@@ -169,7 +169,7 @@ Public Class StartTests
                    IO.File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > '" & opened & "'" & vbLf)
                    Process.Start("chmod", "+x """ & viewer & """").WaitForExit()
                    Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer)
-                   f.MenuItem14.PerformClick()
+                   f.MenuItemContents.PerformClick()
                    WaitFor(Function() IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened) <> "", "the viewer")
                    Assert.True(IO.File.Exists(IO.File.ReadAllText(opened)))
                    Assert.EndsWith("manual.pdf", IO.File.ReadAllText(opened))
