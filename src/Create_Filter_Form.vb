@@ -123,7 +123,7 @@ Public Class Create_Filter_Form
         TextBoxSQLQuery.Text = StrComboBoxSQLQuery
     End Sub
 
-    Private Sub ButtonSaveAndExit_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSaveAndExit.Click
+    Private Sub ButtonSaveAndExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSaveAndExit.Click
         Dim errStr As String = ""
 
         Try

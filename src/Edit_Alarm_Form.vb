@@ -147,7 +147,7 @@ Partial Public Class Edit_Alarm_Form
 
     End Sub
 
-    Private Sub ButtonExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
+    Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
         'code for when close button is pressed
         Try
             Me.Close()

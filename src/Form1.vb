@@ -101,7 +101,7 @@ Quit_Sub:
     ''' KeyPress fires before the key is applied to the text. Enter reloads only with autorun on,
     ''' and only then is the key marked handled.
     ''' </summary>
-    Private Sub TextBox1_Keypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMessage.KeyPress
+    Private Sub TextBoxMessage_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMessage.KeyPress
         If e.KeyChar = ChrW(13) Then
             If CheckBoxAutorunFilters.Checked = False Then GoTo Quit_Sub
             Reload_Grid(False)
@@ -305,7 +305,7 @@ Quit_Sub:
     End Sub
 
 
-    Private Sub ButtonPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLoadActive.Click
+    Private Sub ButtonLoadActive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLoadActive.Click
         Reload_Grid(False)
         ListView1.Focus()
     End Sub
@@ -436,7 +436,7 @@ Quit_Sub:
     ''' <summary>
     ''' Filters and window bounds are saved only when the form has closed.
     ''' </summary>
-    Private Sub Form1_Exit(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub Form1_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         dynDynamicFilters.SaveFiltersToFile()
         SaveWindowPosition()
     End Sub

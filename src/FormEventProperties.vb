@@ -22,10 +22,10 @@ Public Class FormEventProperties
     End Sub
 
     ''' <summary>
-    ''' This handles KeyDown despite its name. KeyPreview is set in the designer, so Up and Down
-    ''' reach the form even when a text box has focus.
+    ''' KeyPreview is set in the designer, so Up and Down reach the form even when a text box has
+    ''' focus.
     ''' </summary>
-    Private Sub MyBase_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub FormEventProperties_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         'Check for the Up key
         If e.KeyValue = System.Windows.Forms.Keys.Up Then

@@ -53,7 +53,7 @@ Public Class formConfig
         UpdateProcessHost()
     End Sub
 
-    Private Sub TextBoxMaxDataLoad_TextChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMaxDataLoad.KeyPress
+    Private Sub TextBoxMaxDataLoad_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMaxDataLoad.KeyPress
         ' Only the digit keys 0 to 9 (codes 48 to 57), backspace (8) and delete (127) get through.
         ' Every other key, control keys included, is dropped by setting Handled.
         If Not (Asc(e.KeyChar) = 8) And Not (Asc(e.KeyChar) = 127) Then

@@ -32,7 +32,7 @@ Partial Public Class formPopup
         End If
     End Sub
 
-    Private Sub ButtonDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMarkRead.Click
+    Private Sub ButtonMarkRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMarkRead.Click
         If ListBoxAlarms.SelectedIndex <> -1 Then
             Dim intCount As Short
             Dim dt As DataTable = dsPopupAlarms.Tables(0)
@@ -128,10 +128,7 @@ Partial Public Class formPopup
         Call PopulatePopupAlarmList()
     End Sub
 
-    ''' <summary>
-    ''' Despite its name, this handles a double-click.
-    ''' </summary>
-    Private Sub ListBoxAlarms_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBoxAlarms.DoubleClick
+    Private Sub ListBoxAlarms_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBoxAlarms.DoubleClick
         If ListBoxAlarms.SelectedIndex <> -1 Then
             Call ShowAlarmInGrid()
         End If
