@@ -214,7 +214,7 @@ Public Class Create_Alarm_Form
     ''' </summary>
     Private Sub Create_Alarm()
         Dim strSQL, strBorderValue As String
-        Dim intRows, intSeconds As Short
+        Dim intAnswer, intMinutesPerUnit As Short
         Dim datSet As DataSet
         Dim intPopup As Short
 
@@ -254,11 +254,11 @@ Public Class Create_Alarm_Form
             'This might be ugly, but it works:
             Select Case Me.ComboBoxIntervalUnits.Text
                 Case "min(s)"
-                    intSeconds = 1
+                    intMinutesPerUnit = 1
                 Case "hour(s)"
-                    intSeconds = 60
+                    intMinutesPerUnit = 60
                 Case "day(s)"
-                    intSeconds = 1440
+                    intMinutesPerUnit = 1440
             End Select
 
             If Not IsNumeric(Me.TextBoxInterval.Text) Then
@@ -269,7 +269,7 @@ Public Class Create_Alarm_Form
             ' The factor converts the interval to minutes, so the allowed range is 3 to 28800
             ' inclusive, e.g. 2 hour(s) gives 120. An unrecognised unit leaves the factor at 0,
             ' which fails this check.
-            If CDbl(Me.TextBoxInterval.Text) * intSeconds < 3 Or CDbl(Me.TextBoxInterval.Text) * intSeconds > 20 * 1440 Then
+            If CDbl(Me.TextBoxInterval.Text) * intMinutesPerUnit < 3 Or CDbl(Me.TextBoxInterval.Text) * intMinutesPerUnit > 20 * 1440 Then
                 MsgBox("Valid intervals are 3 minutes to 20 days")
                 GoTo ExitTheSub
             End If
@@ -289,8 +289,8 @@ Public Class Create_Alarm_Form
                     ' confirmation.
                     If datSet.Tables(0).Rows.Item(0).Item("Deleted") = 0 Then
                         ' With OkCancel, OK returns 1.
-                        intRows = CShort(MsgBox("The name exists already. Overwrite?", MsgBoxStyle.OkCancel))
-                        If intRows <> 1 Then
+                        intAnswer = CShort(MsgBox("The name exists already. Overwrite?", MsgBoxStyle.OkCancel))
+                        If intAnswer <> 1 Then
                             GoTo ExitTheSub
                         End If
                     End If
@@ -302,7 +302,7 @@ Public Class Create_Alarm_Form
                     strSQL = strSQL & ", SQL_Query='" & Me.TextBoxSQLQuery.Text.Replace("'", "''") & "'"
                     strSQL = strSQL & ", Border_value='" & strBorderValue & "'"
                     ' Stored in minutes, the same value that was range-checked above.
-                    strSQL = strSQL & ", Larm_interval=" & (CDbl(Me.TextBoxInterval.Text) * intSeconds)
+                    strSQL = strSQL & ", Larm_interval=" & (CDbl(Me.TextBoxInterval.Text) * intMinutesPerUnit)
                     strSQL = strSQL & ", Next_run_time='1970-01-01'"
                     strSQL = strSQL & ", Email_addresses='" & Me.TextBoxEmail.Text.Replace("'", "''") & "'"
                     strSQL = strSQL & ", Popup_active=" & intPopup
@@ -320,7 +320,7 @@ Public Class Create_Alarm_Form
                         strSQL = strSQL & ", '" & Me.TextBoxAlarmName.Text.Replace("'", "''") & "'"
                         strSQL = strSQL & ", '" & Me.TextBoxSQLQuery.Text.Replace("'", "''") & "'"
                         strSQL = strSQL & ", '" & strBorderValue & "'"
-                        strSQL = strSQL & ", " & (CDbl(Me.TextBoxInterval.Text) * intSeconds)
+                        strSQL = strSQL & ", " & (CDbl(Me.TextBoxInterval.Text) * intMinutesPerUnit)
                         strSQL = strSQL & ", '1970-01-01'"
                         strSQL = strSQL & ", '" & Me.TextBoxEmail.Text.Replace("'", "''") & "'"
                         strSQL = strSQL & ", " & intPopup & ")"

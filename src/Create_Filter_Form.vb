@@ -11,7 +11,7 @@ Public Class Create_Filter_Form
             Dim i As Short
             ' Setting the defaults below raises change handlers that rebuild the query, so the
             ' text present before Load is kept and put back afterwards.
-            Dim StrComboBoxSQLQuery As String = TextBoxSQLQuery.Text
+            Dim strSQLQuery As String = TextBoxSQLQuery.Text
 
             'Fetch all items from the host combobox
             Me.SuspendLayout()
@@ -33,7 +33,7 @@ Public Class Create_Filter_Form
             If ComboBoxProcess.SelectedIndex = -1 Then
                 ComboBoxProcess.SelectedIndex = 0
             End If
-            TextBoxSQLQuery.Text = StrComboBoxSQLQuery
+            TextBoxSQLQuery.Text = strSQLQuery
             Me.ResumeLayout()
         Catch ex As Exception
             Main_Program.Exception_Procedure(ex)
@@ -53,65 +53,65 @@ Public Class Create_Filter_Form
     End Sub
 
     Private Sub SQLCommand()
-        Dim StrComboBoxSQLQuery As String = ""
+        Dim strSQLQuery As String = ""
 
         Try
             ' Changes raised while the form is hidden, such as those from ResetFields after
             ' closing, clear the query instead of building one.
             If Me.Visible Then
                 'Check if negation is enabled
-                If CheckBoxNegate.Checked Then StrComboBoxSQLQuery = "NOT ("
+                If CheckBoxNegate.Checked Then strSQLQuery = "NOT ("
 
                 'Check severity
                 If Not (ComboBoxSeverity.SelectedIndex = 7 And ComboBoxSeverityUpDown.SelectedItem = "<=") Then
                     ' Severity index 0 to 7 runs from Emergency to Debug, so "<=" Debug matches
                     ' every message and adds no clause. Example: "Warning" with ">=" gives "
                     ' SEVERITY >= 4 and".
-                    StrComboBoxSQLQuery &= " SEVERITY " & ComboBoxSeverityUpDown.SelectedItem & " " & ComboBoxSeverity.SelectedIndex & " and"
+                    strSQLQuery &= " SEVERITY " & ComboBoxSeverityUpDown.SelectedItem & " " & ComboBoxSeverity.SelectedIndex & " and"
                 End If
 
                 'Check facility
                 If ComboBoxFacility.SelectedIndex <> 0 Then
                     ' Index 0 is "Any", so the facility code is the index minus one. Example:
                     ' "Mail (2)" sits at index 3 and gives " FACILITY = 2 and".
-                    StrComboBoxSQLQuery &= " FACILITY = " & ComboBoxFacility.SelectedIndex - 1 & " and"
+                    strSQLQuery &= " FACILITY = " & ComboBoxFacility.SelectedIndex - 1 & " and"
                 End If
 
                 'Check hosts
                 If Not (CheckedListBoxHosts.CheckedItems.Contains("Any")) And CheckedListBoxHosts.CheckedItems.Count > 0 Then
                     ' Single quotes are doubled so host names stay inside the SQL string literal.
-                    StrComboBoxSQLQuery &= " HEADER_HOST in ('" & CheckedListBoxHosts.CheckedItems(0).Replace("'", "''") & "'"
+                    strSQLQuery &= " HEADER_HOST in ('" & CheckedListBoxHosts.CheckedItems(0).Replace("'", "''") & "'"
 
                     Dim i As Short
                     For i = 1 To CheckedListBoxHosts.CheckedItems.Count - 1
-                        StrComboBoxSQLQuery &= ", '" & CheckedListBoxHosts.CheckedItems(i).Replace("'", "''") & "'"
+                        strSQLQuery &= ", '" & CheckedListBoxHosts.CheckedItems(i).Replace("'", "''") & "'"
                     Next
-                    StrComboBoxSQLQuery &= ") and"
+                    strSQLQuery &= ") and"
                 End If
 
                 'Check process
                 If Not (ComboBoxProcess.SelectedItem = "Any") Then
-                    StrComboBoxSQLQuery &= " MSG_TAG = '" & ComboBoxProcess.SelectedItem.Replace("'", "''") & "' and"
+                    strSQLQuery &= " MSG_TAG = '" & ComboBoxProcess.SelectedItem.Replace("'", "''") & "' and"
                 End If
 
                 'Check message
                 If TextBoxMessage.Text <> "" Then
                     ' The ESCAPE clause is added only when CleanSQL changed the text.
                     If TextBoxMessage.Text <> Main_Program.CleanSQL(TextBoxMessage.Text) Then
-                        StrComboBoxSQLQuery &= " MSG_CONTENT LIKE '%" & Main_Program.CleanSQL(TextBoxMessage.Text) & "%' ESCAPE '\' and"
+                        strSQLQuery &= " MSG_CONTENT LIKE '%" & Main_Program.CleanSQL(TextBoxMessage.Text) & "%' ESCAPE '\' and"
                     Else
-                        StrComboBoxSQLQuery &= " MSG_CONTENT LIKE '%" & Main_Program.CleanSQL(TextBoxMessage.Text) & "%' and"
+                        strSQLQuery &= " MSG_CONTENT LIKE '%" & Main_Program.CleanSQL(TextBoxMessage.Text) & "%' and"
                     End If
                 End If
 
                 'A negation without any condition gives an empty query
-                If StrComboBoxSQLQuery = "NOT (" Then StrComboBoxSQLQuery = ""
+                If strSQLQuery = "NOT (" Then strSQLQuery = ""
 
                 'Remove last "and"
-                If StrComboBoxSQLQuery <> "" Then StrComboBoxSQLQuery = StrComboBoxSQLQuery.Remove(StrComboBoxSQLQuery.Length - 4, 4)
+                If strSQLQuery <> "" Then strSQLQuery = strSQLQuery.Remove(strSQLQuery.Length - 4, 4)
 
                 'Add a parenthesis at the last end if negation is true and Query is not empty
-                If CheckBoxNegate.Checked And (StrComboBoxSQLQuery <> "") Then StrComboBoxSQLQuery &= ")"
+                If CheckBoxNegate.Checked And (strSQLQuery <> "") Then strSQLQuery &= ")"
 
             End If
         Catch ex As Exception
@@ -120,7 +120,7 @@ Public Class Create_Filter_Form
 
         ' This is outside the Try, so a hidden form or a failed build always leaves the query box
         ' empty.
-        TextBoxSQLQuery.Text = StrComboBoxSQLQuery
+        TextBoxSQLQuery.Text = strSQLQuery
     End Sub
 
     Private Sub ButtonSaveAndExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSaveAndExit.Click

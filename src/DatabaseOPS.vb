@@ -9,7 +9,7 @@ Public Class DatabaseOPS
     Public Event Value_Waiting(ByVal identifier As String, ByVal value As Object)
     Public Event Start_Loading()
     Public Event Stop_Loading(ByVal strMessage As String)
-    Public Event Thread_Complete(ByVal indentifier As String)
+    Public Event Thread_Complete(ByVal identifier As String)
     Public Event Interim_Data(ByVal identifier As String, ByRef dataset As System.Data.DataSet)
 
     ''' <summary>

@@ -146,7 +146,7 @@ Public Class DynamicFilters
             Sort()
             RaiseEvent FilterMenuChanged()
         Catch ex As Exception
-            ExceptionProcedure("DynamicFilters, Add", ex)
+            ExceptionProcedure("DynamicFilters, Delete", ex)
         End Try
     End Sub
 
@@ -245,7 +245,7 @@ Public Class DynamicFilters
                 Me.strFilters(I).Split(ControlChars.Tab)(1) & ControlChars.Tab & (Not varOldValue)
             RaiseEvent FilterClicked()
         Catch ex As Exception
-            ExceptionProcedure("DynamicFilters, GetMenu", ex)
+            ExceptionProcedure("DynamicFilters, RaiseMenuItemClickedEvent", ex)
         End Try
     End Sub
 
@@ -266,7 +266,7 @@ Public Class DynamicFilters
                 Return -1
             End If
         Catch ex As Exception
-            ExceptionProcedure("DynamicFilters, GetMenu", ex)
+            ExceptionProcedure("DynamicFilters, Find", ex)
         End Try
     End Function
 
@@ -287,7 +287,7 @@ Public Class DynamicFilters
     End Class
     
 
-    Private Sub ExceptionProcedure(ByVal strProdecure As String, ByVal ex As Exception)
+    Private Sub ExceptionProcedure(ByVal strProcedure As String, ByVal ex As Exception)
         Exception_Procedure(ex)
     End Sub
 

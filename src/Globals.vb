@@ -35,7 +35,7 @@ Public Class Globals
     Public strUserId As String
     Public strUserPassword As String
     Public strMSAccessPath As String = "syslog.mdb"
-    Public strOBDCPath As String
+    Public strODBCPath As String
     Public booSavePassword As Boolean = True
     Public strLicensedEdition As String
     Public booShowID As Boolean = True
@@ -68,7 +68,7 @@ Public Class Globals
     Public colCriticalForeColor As Color = Color.Black
     Public colEmergencyForeColor As Color = Color.Black
     Public colDebugBackColor As Color = Color.White
-    Public colnformationBackColor As Color = Color.White
+    Public colInformationBackColor As Color = Color.White
     Public colNoticeBackColor As Color = Color.White
     Public colWarningBackColor As Color = Color.White
     Public colErrorBackColor As Color = Color.White
@@ -118,7 +118,8 @@ Public Class Globals
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "UserId", strUserId)
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "UserPassword", strUserPassword)
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "MSAccessPath", strMSAccessPath)
-            ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "OBDCPath", strOBDCPath)
+            ' Saved settings keep the value name OBDCPath.
+            ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "OBDCPath", strODBCPath)
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "SavePassword", booSavePassword)
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "ShowID", booShowID)
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "ShowSyslogTime", booShowSyslogTime)
@@ -170,11 +171,9 @@ Public Class Globals
             intValue = colDebugBackColor.ToArgb
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "DebugBackColor", intValue)
             colDebugBackColor = Color.FromArgb(intValue)
-            ' The field is colnformationBackColor, but its registry value is named
-            ' InformationBackColor.
-            intValue = colnformationBackColor.ToArgb
+            intValue = colInformationBackColor.ToArgb
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "InformationBackColor", intValue)
-            colnformationBackColor = Color.FromArgb(intValue)
+            colInformationBackColor = Color.FromArgb(intValue)
             intValue = colNoticeBackColor.ToArgb
             ReadRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "NoticeBackColor", intValue)
             colNoticeBackColor = Color.FromArgb(intValue)
@@ -246,7 +245,7 @@ Public Class Globals
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "UserId", strUserId)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "UserPassword", strUserPassword)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "MSAccessPath", strMSAccessPath)
-            WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "OBDCPath", strOBDCPath)
+            WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "OBDCPath", strODBCPath)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "SavePassword", booSavePassword)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "ShowID", booShowID)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "ShowSyslogTime", booShowSyslogTime)
@@ -274,7 +273,7 @@ Public Class Globals
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "CriticalForeColor", colCriticalForeColor.ToArgb)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "EmergencyForeColor", colEmergencyForeColor.ToArgb)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "DebugBackColor", colDebugBackColor.ToArgb)
-            WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "InformationBackColor", colnformationBackColor.ToArgb)
+            WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "InformationBackColor", colInformationBackColor.ToArgb)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "NoticeBackColor", colNoticeBackColor.ToArgb)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "WarningBackColor", colWarningBackColor.ToArgb)
             WriteRegistry(Registry.LocalMachine, "Software\Corvane\SyslogView", "ErrorBackColor", colErrorBackColor.ToArgb)

@@ -38,7 +38,7 @@ Public Class Log_In_Form
 
 
         TextBoxAccessDatabase.Text = [Global].strMSAccessPath
-        ComboBoxODBCDatabase.Text = [Global].strOBDCPath
+        ComboBoxODBCDatabase.Text = [Global].strODBCPath
 
         If [Global].strMSAccessPath <> Nothing Then
             RadioButtonAccess.Checked = True
@@ -320,10 +320,10 @@ Public Class Log_In_Form
                 'Checks if the databse is enabled
                 If RadioButtonODBC.Checked = True Then
                     'set the global databse
-                    [Global].strOBDCPath = ComboBoxODBCDatabase.Text
+                    [Global].strODBCPath = ComboBoxODBCDatabase.Text
                 Else
                     'clear the global databse 
-                    [Global].strOBDCPath = ""
+                    [Global].strODBCPath = ""
                 End If
                 Me.Close()
             End If

@@ -24,41 +24,41 @@ Module RightClickMenu
         menuItemCopy.Text = "Copy this event to clipboard"
         listviewMenu.MenuItems.Add(menuItemCopy)
         AddHandler menuItemCopy.Click, AddressOf menuItemCopy_Click
-        Dim SafeAreaMenu As MenuItem = _
+        Dim menuItemAround As MenuItem = _
                     New MenuItem()
-        SafeAreaMenu.Text = "Show items around this entry within"
-        listviewMenu.MenuItems.Add(SafeAreaMenu)
+        menuItemAround.Text = "Show items around this entry within"
+        listviewMenu.MenuItems.Add(menuItemAround)
         menuItem2sec = New MenuItem()
         menuItem2sec.Text = "2 seconds"
-        SafeAreaMenu.MenuItems.Add(menuItem2sec)
+        menuItemAround.MenuItems.Add(menuItem2sec)
         AddHandler menuItem2sec.Click, AddressOf menuItem2sec_Click
         menuItem10sec = New MenuItem()
         menuItem10sec.Text = "10 seconds"
-        SafeAreaMenu.MenuItems.Add(menuItem10sec)
+        menuItemAround.MenuItems.Add(menuItem10sec)
         AddHandler menuItem10sec.Click, AddressOf menuItem10sec_Click
         menuItem30sec = New MenuItem()
         menuItem30sec.Text = "30 seconds"
-        SafeAreaMenu.MenuItems.Add(menuItem30sec)
+        menuItemAround.MenuItems.Add(menuItem30sec)
         AddHandler menuItem30sec.Click, AddressOf menuItem30sec_Click
         menuItem1min = New MenuItem()
         menuItem1min.Text = "1 minute"
-        SafeAreaMenu.MenuItems.Add(menuItem1min)
+        menuItemAround.MenuItems.Add(menuItem1min)
         AddHandler menuItem1min.Click, AddressOf menuItem1min_Click
         menuItem5min = New MenuItem()
         menuItem5min.Text = "5 minutes"
-        SafeAreaMenu.MenuItems.Add(menuItem5min)
+        menuItemAround.MenuItems.Add(menuItem5min)
         AddHandler menuItem5min.Click, AddressOf menuItem5min_Click
         menuItem30min = New MenuItem()
         menuItem30min.Text = "30 minutes"
-        SafeAreaMenu.MenuItems.Add(menuItem30min)
+        menuItemAround.MenuItems.Add(menuItem30min)
         AddHandler menuItem30min.Click, AddressOf menuItem30min_Click
         menuItem1hour = New MenuItem()
         menuItem1hour.Text = "1 hour"
-        SafeAreaMenu.MenuItems.Add(menuItem1hour)
+        menuItemAround.MenuItems.Add(menuItem1hour)
         AddHandler menuItem1hour.Click, AddressOf menuItem1hour_Click
         menuItem3hours = New MenuItem()
         menuItem3hours.Text = "3 hours"
-        SafeAreaMenu.MenuItems.Add(menuItem3hours)
+        menuItemAround.MenuItems.Add(menuItem3hours)
         AddHandler menuItem3hours.Click, AddressOf menuItem3hours_Click
         ' The menu replaces any earlier ContextMenu on the list. Each handler reads the selection
         ' at click time, not when the menu is built.

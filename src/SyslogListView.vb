@@ -429,7 +429,7 @@ Public Class SyslogListView
                     If Main_Program.[Global].booShowIcons = True Then
                         lstItem.ImageIndex = 0
                     End If
-                    lstItem.BackColor = Main_Program.[Global].colnformationBackColor
+                    lstItem.BackColor = Main_Program.[Global].colInformationBackColor
                     lstItem.ForeColor = Main_Program.[Global].colInformationForeColor
                 Case "7"
                     If Main_Program.[Global].booShowIcons = True Then

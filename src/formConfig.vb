@@ -132,7 +132,7 @@ Public Class formConfig
         LabelEmergency.ForeColor = Main_Program.[Global].colEmergencyForeColor
 
         LabelDebug.BackColor = Main_Program.[Global].colDebugBackColor
-        LabelInformation.BackColor = Main_Program.[Global].colnformationBackColor
+        LabelInformation.BackColor = Main_Program.[Global].colInformationBackColor
         LabelNotice.BackColor = Main_Program.[Global].colNoticeBackColor
         LabelWarning.BackColor = Main_Program.[Global].colWarningBackColor
         LabelError.BackColor = Main_Program.[Global].colErrorBackColor
@@ -172,7 +172,7 @@ Public Class formConfig
         Main_Program.[Global].colCriticalForeColor = LabelCritical.ForeColor
         Main_Program.[Global].colEmergencyForeColor = LabelEmergency.ForeColor
         Main_Program.[Global].colDebugBackColor = LabelDebug.BackColor
-        Main_Program.[Global].colnformationBackColor = LabelInformation.BackColor
+        Main_Program.[Global].colInformationBackColor = LabelInformation.BackColor
         Main_Program.[Global].colNoticeBackColor = LabelNotice.BackColor
         Main_Program.[Global].colWarningBackColor = LabelWarning.BackColor
         Main_Program.[Global].colErrorBackColor = LabelError.BackColor
