@@ -5,7 +5,7 @@ Public Class About_Form
     End Sub
 
     Private Sub About_Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        LabelVersionNumber.Text = "Contoso SyslogView version 2.3.0"
+        LabelVersionNumber.Text = "Contoso SyslogView version " & Globals.VERSION_NUMBER
         LabelCustomer.Text = "Licensed to " & Main_Program.[Global].strCustomerName
         Select Case Main_Program.[Global].strLicensedEdition
             Case "SBE"

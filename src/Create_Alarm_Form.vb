@@ -214,7 +214,7 @@ Public Class Create_Alarm_Form
     ''' </summary>
     Private Sub Create_Alarm()
         Dim strSQL, strBorderValue As String
-        Dim intAnswer, intMinutesPerUnit As Short
+        Dim intMinutesPerUnit As Short
         Dim datSet As DataSet
         Dim intPopup As Short
 
@@ -288,9 +288,7 @@ Public Class Create_Alarm_Form
                     ' A name held by a deleted row is reused without asking. A live row needs
                     ' confirmation.
                     If datSet.Tables(0).Rows.Item(0).Item("Deleted") = 0 Then
-                        ' With OkCancel, OK returns 1.
-                        intAnswer = CShort(MsgBox("The name exists already. Overwrite?", MsgBoxStyle.OkCancel))
-                        If intAnswer <> 1 Then
+                        If MsgBox("The name exists already. Overwrite?", MsgBoxStyle.OkCancel) <> MsgBoxResult.Ok Then
                             GoTo ExitTheSub
                         End If
                     End If

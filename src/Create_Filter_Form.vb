@@ -132,7 +132,7 @@ Public Class Create_Filter_Form
             If Not (DataHandler.dbOPS.CheckSyntax("select * from syslog where " & TextBoxSQLQuery.Text, Main_Program.Global.strDSNString, errStr)) Then
                 MsgBox("There is a error in your SQL query, please try again!")
             Else
-                Main_Program.dynDynamicFilters.Add(TextBoxFiltername.Text, TextBoxSQLQuery.Text, 0, 0)
+                Main_Program.dynDynamicFilters.Add(TextBoxFiltername.Text, TextBoxSQLQuery.Text, False, False)
                 Me.Close()
             End If
         Catch ex As Exception
@@ -140,11 +140,10 @@ Public Class Create_Filter_Form
             If ex.Message = "Licence limit reached error!" Then
                 MsgBox("You can not create more filters under the current license!", MsgBoxStyle.Exclamation, "License limit reached")
             ElseIf ex.Message = "Name exists error!" Then
-                Dim answer As Short = MsgBox("Filter name already exists, overwrite?", MsgBoxStyle.YesNo)
-                ' 6 is the Yes result of MsgBox. A final argument of 1 lets Add replace the
-                ' existing filter.
-                If answer = 6 Then
-                    Main_Program.dynDynamicFilters.Add(TextBoxFiltername.Text, TextBoxSQLQuery.Text, 0, 1)
+                Dim answer As MsgBoxResult = MsgBox("Filter name already exists, overwrite?", MsgBoxStyle.YesNo)
+                ' A final argument of True lets Add replace the existing filter.
+                If answer = MsgBoxResult.Yes Then
+                    Main_Program.dynDynamicFilters.Add(TextBoxFiltername.Text, TextBoxSQLQuery.Text, False, True)
                 End If
                 ' The form closes whether or not the filter was overwritten.
                 Me.Close()
@@ -162,7 +161,7 @@ Public Class Create_Filter_Form
             Dim idx As Short = 0
             For idx = 0 To CheckedListBoxHosts.Items.Count - 1
                 If Not (idx = CheckedListBoxHosts.SelectedIndex) Then
-                    CheckedListBoxHosts.SetItemChecked(idx, 0)
+                    CheckedListBoxHosts.SetItemChecked(idx, False)
                 End If
             Next
         Else
@@ -187,21 +186,21 @@ Public Class Create_Filter_Form
         ComboBoxSeverityUpDown.Text = "<="
         TextBoxMessage.Text = Nothing
         TextBoxSQLQuery.Text = Nothing
-        TextBoxSQLQuery.Enabled = 0
+        TextBoxSQLQuery.Enabled = False
         TextBoxFiltername.Text = Nothing
         CheckBoxNegate.Enabled = True
         CheckBoxNegate.Checked = False
     End Sub
 
     Public Sub HideFields()
-        TextBoxSQLQuery.Enabled = 1
-        CheckedListBoxHosts.Enabled = 0
-        ComboBoxFacility.Enabled = 0
-        ComboBoxProcess.Enabled = 0
-        ComboBoxSeverity.Enabled = 0
-        ComboBoxSeverityUpDown.Enabled = 0
-        TextBoxMessage.Enabled = 0
-        CheckBoxNegate.Enabled = 0
+        TextBoxSQLQuery.Enabled = True
+        CheckedListBoxHosts.Enabled = False
+        ComboBoxFacility.Enabled = False
+        ComboBoxProcess.Enabled = False
+        ComboBoxSeverity.Enabled = False
+        ComboBoxSeverityUpDown.Enabled = False
+        TextBoxMessage.Enabled = False
+        CheckBoxNegate.Enabled = False
     End Sub
 
     Private Sub ButtonEditQuery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEdit.Click
@@ -216,7 +215,7 @@ Public Class Create_Filter_Form
             ComboBoxSeverity.Enabled = True
             ComboBoxSeverityUpDown.Enabled = True
             TextBoxMessage.Enabled = True
-            TextBoxSQLQuery.Enabled = 0
+            TextBoxSQLQuery.Enabled = False
             CheckBoxNegate.Enabled = True
             ' Leaving edit mode rebuilds the query from the controls and drops any hand edits.
             SQLCommand()

@@ -102,7 +102,7 @@ Quit_Sub:
     ''' and only then is the key marked handled.
     ''' </summary>
     Private Sub TextBoxMessage_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMessage.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             If CheckBoxAutorunFilters.Checked = False Then GoTo Quit_Sub
             Reload_Grid(False)
             e.Handled = True
@@ -111,7 +111,7 @@ Quit_Sub:
         End If
         ' Text is still the value before the backspace, so this reloads when backspace is pressed
         ' on an already empty box, not when the last character is deleted.
-        If e.KeyChar = ChrW(8) Then
+        If e.KeyChar = ControlChars.Back Then
             If TextBoxMessage.Text = "" Then
                 If CheckBoxAutorunFilters.Checked = False Then GoTo Quit_Sub2
                 Reload_Grid(False)
@@ -126,7 +126,7 @@ Quit_Sub2:
     ''' change unticks it, the box must be re-ticked after the last edit.
     ''' </summary>
     Private Sub DateTimePicker1_Keypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DateTimePicker1.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If CheckBoxAutorunFilters.Checked = True Then
                 If f.CheckTimeFilterActive.Checked = True Then
@@ -138,7 +138,7 @@ Quit_Sub2:
     End Sub
 
     Private Sub DateTimePicker2_Keypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DateTimePicker2.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If CheckBoxAutorunFilters.Checked = True Then
                 If f.CheckTimeFilterActive.Checked = True Then

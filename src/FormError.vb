@@ -21,7 +21,7 @@ Public Class FormError
         If excErrorCreatingException.Message.IndexOf("File or assembly name Microsoft.Data.Odbc") <> -1 Then
             ' Chosen only when the message contains the Microsoft.Data.Odbc assembly name, and the
             ' match is case-sensitive.
-            Me.LabelErrorMessage.Text = "ODBC .NET Data Provider (odbc_net.msi) not found. Please download and install the data provider before proceeding!" & Chr(13) & Chr(10)
+            Me.LabelErrorMessage.Text = "ODBC .NET Data Provider (odbc_net.msi) not found. Please download and install the data provider before proceeding!" & vbCrLf
             LINK = "http://www.microsoft.com/downloads/details.aspx?FamilyId=6CCD8427-1017-4F33-A062-D165078E32B1&displaylang=en"
             ' The link is made visible only here, so LinkClicked never runs with LINK unset.
             Me.LinkLabel1.Visible = True

@@ -30,7 +30,7 @@ Public Class Log_In_Form
 
         'Checks if the password is to be saved
         If [Global].strUserPassword <> Nothing Then
-            TextBoxPassword.Text = DESDecrypt([Global].strUserPassword, "0a01..x1")
+            TextBoxPassword.Text = DESDecrypt([Global].strUserPassword, Globals.ENCRYPTION_KEY)
         Else : TextBoxPassword.Text = Nothing ' Sets the password
         End If
 
@@ -64,7 +64,7 @@ Public Class Log_In_Form
     Private Sub Log_In_Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         WriteToLog("start Log_In_Form_Activated")
 
-        If TextBoxPassword.Enabled = True And CheckBoxLogRememberPassword.Checked = 0 Then
+        If TextBoxPassword.Enabled = True And CheckBoxLogRememberPassword.Checked = False Then
             'Set focus to the password textbox
             TextBoxPassword.Focus()
         Else
@@ -96,10 +96,10 @@ Public Class Log_In_Form
 
 
         WriteToLog("start RadioButtonAccess_CheckedChanged")
-        TextBoxUsername.Enabled = 0
-        TextBoxPassword.Enabled = 0
-        ComboBoxODBCDatabase.Enabled = 0
-        TextBoxAccessDatabase.Enabled = 1
+        TextBoxUsername.Enabled = False
+        TextBoxPassword.Enabled = False
+        ComboBoxODBCDatabase.Enabled = False
+        TextBoxAccessDatabase.Enabled = True
         TextBoxUsername.Text = Nothing
         TextBoxPassword.Text = Nothing
         WriteToLog("end RadioButtonAccess_CheckedChanged")
@@ -107,10 +107,10 @@ Public Class Log_In_Form
 
     Private Sub RadioButtonODBC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonODBC.CheckedChanged
         WriteToLog("start RadioButtonODBC_CheckedChanged")
-        TextBoxUsername.Enabled = 1
-        TextBoxPassword.Enabled = 1
-        ComboBoxODBCDatabase.Enabled = 1
-        TextBoxAccessDatabase.Enabled = 0
+        TextBoxUsername.Enabled = True
+        TextBoxPassword.Enabled = True
+        ComboBoxODBCDatabase.Enabled = True
+        TextBoxAccessDatabase.Enabled = False
         WriteToLog("end RadioButtonODBC_CheckedChanged")
     End Sub
 
@@ -301,7 +301,7 @@ Public Class Log_In_Form
                 'Checks if the remember password checkbox is checked
                 If CheckBoxLogRememberPassword.Checked = True Then
                     'Store the password
-                    [Global].strUserPassword = DESEncrypt(TextBoxPassword.Text, "0a01..x1")
+                    [Global].strUserPassword = DESEncrypt(TextBoxPassword.Text, Globals.ENCRYPTION_KEY)
                 Else
                     'clear the global password
                     [Global].strUserPassword = ""
