@@ -91,8 +91,4 @@ Public Class Check_Logs_Form
         ' Reloads the grid without the alarm filter.
         ThreadSafeReloadGrid(False)
     End Sub
-
-    Private Sub Label6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.Click
-
-    End Sub
 End Class

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports DataHandler
 Public Class Create_Alarm_Form
     Inherits System.Windows.Forms.Form
 

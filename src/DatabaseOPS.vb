@@ -136,7 +136,6 @@ Public Class DatabaseOPS
 
                     myOdbcConnection.Open()
 
-                    Dim datStartTime As DateTime = Now
                     myOdbcDataAdapter.Fill(myDataSet, "Syslog")
                     myOdbcConnection.Close()
                     myOdbcConnection.Dispose()

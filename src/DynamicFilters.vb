@@ -253,12 +253,12 @@ Public Class DynamicFilters
         Try
             If Not strFilters Is Nothing Then
                 If strFilters.Length <> 0 Then
-                    Dim I As Object = -1
+                    Dim I As Short = -1
                     Do
                         I += 1
                     Loop Until strFilterName = strFilters(I).Split(ControlChars.Tab)(0) Or I = strFilters.Length - 1
                     If Not strFilterName = strFilters(I).Split(ControlChars.Tab)(0) Then I = -1
-                    Find = CShort(I)
+                    Find = I
                 Else
                     Return -1
                 End If

@@ -281,9 +281,7 @@ Quit_Sub:
 
 
     Private Sub MenuItemContents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemContents.Click
-        Dim h As New HelpProvider
-        h.HelpNamespace = "Datagram SyslogView manual.pdf"
-        Help.ShowHelp(Me, h.HelpNamespace)
+        Help.ShowHelp(Me, "Datagram SyslogView manual.pdf")
     End Sub
 
     ''' <summary>

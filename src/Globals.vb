@@ -198,9 +198,7 @@ Public Class Globals
             ' With no stored value colCustomColors stays Nothing, which Dispose checks before
             ' saving.
             If Not strColor Is Nothing Then
-                Dim strArray() As String
-                ReDim strArray(strColor.Split(":"c).Length - 1)
-                strArray = strColor.Split(":"c)
+                Dim strArray() As String = strColor.Split(":"c)
                 ReDim colCustomColors(0 To strArray.Length - 1)
                 Dim i As Int16
                 For i = 0 To strArray.Length - 1

@@ -387,21 +387,17 @@ Public Class Log_In_Form
             WriteToLog("start CheckLogin")
 
             Dim booReturnValue As Boolean = True
-            Dim strLastMessage As String
 
             If Not dbOPS.CheckSyntax("select * from syslog", [Global].strDSNString, strErrorMessage) Then
                 booReturnValue = False
-                strLastMessage = strErrorMessage
             End If
 
             If Not dbOPS.CheckSyntax("select * from alarmdefinitions", [Global].strDSNString, strErrorMessage) Then
                 booReturnValue = False
-                strLastMessage = strErrorMessage
             End If
 
             If Not dbOPS.CheckSyntax("select * from triggered_alarms", [Global].strDSNString, strErrorMessage) Then
                 booReturnValue = False
-                strLastMessage = strErrorMessage
             End If
 
             WriteToLog("end CheckLogin")

@@ -81,7 +81,6 @@ Module Registry_Handling
                 Return 1
             End If
 
-            ReDim Values(RegKeyTemp.GetValueNames.Length - 1)
             Values = RegKeyTemp.GetValueNames()
             RegKeyTemp.Close()
             Return 0

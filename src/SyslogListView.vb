@@ -95,7 +95,6 @@ Public Class SyslogListView
                 Me.Columns(0).Width = -1
             Else
                 Me.Columns(0).Width = Me.Columns(0).Width
-                Me.Columns(0).Width = Me.Columns(0).Width
             End If
         Else
             Me.Columns(0).Width = 0
@@ -236,7 +235,7 @@ Public Class SyslogListView
             End If
             Dim lstItem As ListViewItem
             Me.Busy = True
-            Dim strRowData(8) As String
+            Dim strRowData() As String
 
             For i = 0 To Me.queueData.Count - 1
                 ' A row with fewer than nine fields makes a later index throw, which ends

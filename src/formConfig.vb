@@ -1,5 +1,4 @@
 Imports System.Data.Odbc
-Imports Microsoft.Data
 
 Public Class formConfig
 
