@@ -32,9 +32,8 @@ Public Class FormError
 
     Private Sub FormError_Close(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Closed
         ' Closed fires for the Close button and the title bar alike, so every close writes the log
-        ' before quitting.
+        ' before Exception_Procedure quits.
         Me.SaveErrorLog()
-        Application.Exit()
     End Sub
 
     Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
@@ -58,7 +57,8 @@ Public Class FormError
             stmErrorLog.WriteLine(excErrorCreatingException.ToString)
             stmErrorLog.Close()
         Catch exc As Exception
-            ' The application still exits after this message, since the caller calls Exit next.
+            ' The application still exits after this message, since Exception_Procedure calls Exit
+            ' once the window has closed.
             MsgBox("Could not save error file, exiting!", MsgBoxStyle.Critical, "Fatal Error")
         End Try
     End Sub

@@ -448,10 +448,14 @@ Module Main_Program
 
     ''' <summary>
     ''' Only the first exception shows a dialog. frmError is never cleared, so later calls do
-    ''' nothing.
+    ''' nothing. A call from a worker thread is handed to the main form's thread, so the dialog
+    ''' runs no message loop beside the main form's; once the main form is gone, the program is
+    ''' ending and such a call shows nothing.
     ''' </summary>
     Public Sub Exception_Procedure(ByVal ex As Exception)
-        If frmError Is Nothing Then
+        If Not (f Is Nothing) AndAlso f.InvokeRequired Then
+            If f.IsHandleCreated Then f.Invoke(New Action(Of Exception)(AddressOf Exception_Procedure), New Object() {ex})
+        ElseIf frmError Is Nothing Then
             If Not (f Is Nothing) Then
                 ' The timers are stopped before the modal dialog so their ticks cannot run while
                 ' it is open.
@@ -460,6 +464,9 @@ Module Main_Program
             frmError = New FormError()
             frmError.excErrorCreatingException = ex
             frmError.ShowDialog()
+            ' Called from the window's own Closed event, Exit would not end the loop of a main form
+            ' that the window was opened over.
+            Application.Exit()
         End If
     End Sub
     Private Function CheckDependencies() As Boolean
