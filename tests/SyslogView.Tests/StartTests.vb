@@ -185,6 +185,30 @@ Public Class StartTests
                    Ui.Invoke(frm, "SaveErrorLog")
                    Assert.StartsWith("test failure", IO.File.ReadAllText("error.log"))
                    frm.Hide()
+                   ' Two workers' errors open one window, on the main form's thread. The forms
+                   ' refuse the Exit that follows, so the session stays.
+                   Dim keep As FormClosingEventHandler = Sub(sender, e) e.Cancel = e.CloseReason = CloseReason.ApplicationExitCall
+                   Dim opened As New List(Of Form), ownedByMainThread As Boolean
+                   Ui.Answer(Of FormError)(Sub(shown)
+                                               ownedByMainThread = Not shown.InvokeRequired
+                                               opened.AddRange(Application.OpenForms.Cast(Of Form))
+                                               opened.ForEach(Sub(x) AddHandler x.FormClosing, keep)
+                                               shown.Invoke(New MethodInvoker(AddressOf shown.Close))
+                                           End Sub)
+                   Dim workers As New List(Of Threading.Thread)
+                   For i As Integer = 1 To 2
+                       workers.Add(New Threading.Thread(Sub() Exception_Procedure(New InvalidOperationException("worker failure"))))
+                   Next
+                   workers.ForEach(Sub(t) t.Start())
+                   Try
+                       WaitFor(Function() workers.TrueForAll(Function(t) t.Join(0)), "the workers' error window")
+                   Finally
+                       opened.ForEach(Sub(x) RemoveHandler x.FormClosing, keep)
+                       GetType(Globals).Assembly.GetType("SyslogView.Main_Program").GetField("frmError", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+                   End Try
+                   Assert.True(ownedByMainThread)
+                   Assert.Single(opened.OfType(Of FormError).Where(Function(x) x IsNot frm))
+                   Assert.StartsWith("worker failure", IO.File.ReadAllText("error.log"))
                End Sub)
     End Sub
 End Class
